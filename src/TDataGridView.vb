@@ -1,0 +1,93 @@
+Public Class TDataGridView
+    Inherits DataGridView
+
+    ''' <summary>
+    ''' Delete, Ctrl+C and Ctrl+V are handled first, and SuppressKeyPress keeps the key from also
+    ''' reaching the cell as typed input.
+    ''' </summary>
+    Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+
+        Dim colIdx As Integer = Me.CurrentCellAddress.X  'カレントセルが所属する列
+        Dim rowIdx As Integer = Me.CurrentCellAddress.Y  '現在のセルのy座標
+        Dim sc As DataGridViewSelectedCellCollection = Me.SelectedCells   '選択されているすべてのセル
+
+        'Delete
+        If e.KeyCode = Keys.Delete Then
+            ' Delete clears only the current cell, not every selected cell.
+            Me.Item(colIdx, rowIdx).Value = ""
+            e.SuppressKeyPress = True
+        End If
+
+        'コピー(CTRL+C)
+        If e.Control And e.KeyCode = Keys.C Then
+            ' With whole rows selected, all selected rows are copied as CSV. Otherwise only the
+            ' current cell's value is copied.
+            If Me.SelectedRows.Count > 0 Then
+                CopyLine()
+            Else
+                CopyCell(colIdx, rowIdx)
+            End If
+            e.SuppressKeyPress = True
+        End If
+
+        'ペースト(CTRL+V)
+        If e.Control And e.KeyCode = Keys.V Then
+            If Me.SelectedRows.Count > 0 Then
+                PasteLine()
+            Else
+                PasteCell(colIdx, rowIdx)
+            End If
+            e.SuppressKeyPress = True
+        End If
+
+        MyBase.OnKeyDown(e)
+    End Sub
+    Private Sub CopyLine()
+        Clipboard.SetText(GetClipboardContent.GetText(TextDataFormat.CommaSeparatedValue))
+    End Sub
+    Private Sub PasteLine()
+        Dim copy() As String
+        copy = Clipboard.GetText.Split(","c)
+
+        ' The clipboard text is split on every comma, so a 4-column grid needs exactly 3 commas.
+        If copy.Count <> Me.ColumnCount Then
+            MsgBox("Not match CSVcount(" + copy.Count.ToString + ").")
+            Exit Sub
+        End If
+
+        Dim c As DataGridViewCell
+        For Each c In Me.SelectedCells
+            If c.ReadOnly = False Then
+                ' Read-only cells and the EnemyName column keep their values. Every other selected
+                ' cell takes the field with its own column index.
+                If c.OwningColumn.Name.ToString <> "EnemyName" Then
+                    c.Value = copy(c.ColumnIndex)
+                End If
+            End If
+        Next
+    End Sub
+    Private Sub CopyCell(tx As Integer, ty As Integer)
+        Clipboard.SetText(Me.Item(tx, ty).Value)
+    End Sub
+    Private Sub PasteCell(tx As Integer, ty As Integer)
+        Me.Item(tx, ty).Value = Clipboard.GetText(TextDataFormat.CommaSeparatedValue)
+    End Sub
+
+    Public Function GetWidth() As Integer
+        Dim x As Integer = 0
+        ' Scans row 1 from column 0 and stops at the first cell whose text is empty.
+        While (Me.Item(x, 1).Value.ToString() <> "")
+            x += 1
+        End While
+        Return x
+    End Function
+
+    Public Function GetHeight() As Integer
+        Dim y As Integer = 0
+        While (Me.Item(0, y).Value.ToString() <> "")
+            y += 1
+        End While
+        Return y
+    End Function
+
+End Class
