@@ -2,6 +2,11 @@ Public Class TDataGridView
     Inherits DataGridView
 
     ''' <summary>
+    ''' Set by the designers of the grids that take pasted rows.
+    ''' </summary>
+    Public Property AllowMLPaste As Boolean
+
+    ''' <summary>
     ''' Delete, Ctrl+C and Ctrl+V are handled first, and SuppressKeyPress keeps the key from also
     ''' reaching the cell as typed input.
     ''' </summary>

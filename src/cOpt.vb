@@ -39,7 +39,7 @@ Public Class cOpt
             MyBase.Rows.Add(r)
         End If
     End Sub
-    Public Overloads Sub SetRow(key As String, value As String, text As String)
+    Public Overloads Sub SetRow(key As String, value As String, Optional text As String = "")
         Dim row As DataRow
 
         row = MyBase.Rows.Find(key)

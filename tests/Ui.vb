@@ -1,0 +1,117 @@
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs a test as the program runs: on a UI thread of its own (the default form instances of
+''' My.Forms belong to their thread), with an empty temporary data folder as the current directory.
+''' </summary>
+Public Module Ui
+
+    Public Sub Run(body As Action(Of String))
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "canalyze-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Dim err As ExceptionDispatchInfo = Nothing
+        Dim t As New Thread(
+            Sub()
+                Dim old As String = Environment.CurrentDirectory
+                Environment.CurrentDirectory = dir
+                Try
+                    body(dir & Path.DirectorySeparatorChar)
+                Catch ex As Exception
+                    err = ExceptionDispatchInfo.Capture(ex)
+                Finally
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        f.Dispose()
+                    Next
+                    Environment.CurrentDirectory = old
+                End Try
+            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If err IsNot Nothing Then err.Throw()
+    End Sub
+
+    ''' <summary>
+    ''' The main window as the program starts it with these arguments: the default instance, shown,
+    ''' so that its Load runs.
+    ''' </summary>
+    Public Function StartMain(ParamArray args() As String) As CAnalyze.Form1
+        Dim app = CAnalyze.My.MyProject.Application
+        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(app, New ObjectModel.ReadOnlyCollection(Of String)(args))
+        Dim f As CAnalyze.Form1 = CAnalyze.My.MyProject.Forms.Form1
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>
+    ''' Runs act while a timer answers each modal dialog that comes on top, in order: a step may fill
+    ''' the dialog and returns the result to close it with, or None when it clicked a button itself;
+    ''' past the steps a dialog is closed with OK. Returns the texts of the dialogs answered.
+    ''' </summary>
+    Public Function Dialogs(act As Action, ParamArray steps() As Func(Of Form, DialogResult)) As List(Of String)
+        Dim shown As New List(Of String)
+        Dim nextStep As Integer = 0
+        Dim last As Form = Nothing
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 30}
+        AddHandler tm.Tick,
+            Sub()
+                Dim top As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If top Is Nothing OrElse top Is last Then Return
+                last = top
+                AddHandler top.VisibleChanged, Sub() last = Nothing
+                shown.Add(TextOf(top))
+                Dim result As DialogResult = DialogResult.OK
+                If nextStep < steps.Length Then
+                    result = steps(nextStep)(top)
+                    nextStep += 1
+                End If
+                If result <> DialogResult.None Then top.DialogResult = result
+            End Sub
+        tm.Start()
+        Try
+            act()
+        Finally
+            tm.Dispose()
+        End Try
+        Return shown
+    End Function
+
+    ''' <summary>
+    ''' A dialog step that clicks the button once the timer has returned.
+    ''' </summary>
+    Public Function Click(b As Button) As DialogResult
+        b.BeginInvoke(New Action(AddressOf b.PerformClick))
+        Return DialogResult.None
+    End Function
+
+    Private Function TextOf(f As Form) As String
+        If TypeOf f Is CAnalyze.TMsgBox Then Return CType(f, CAnalyze.TMsgBox).Msg.Text
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If field IsNot Nothing Then Return CStr(field.GetValue(f))
+        Return f.Text
+    End Function
+
+    ''' <summary>
+    ''' Pumps the message loop until cond holds (awaited downloads finish on this thread).
+    ''' </summary>
+    Public Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim until As Date = Date.Now.AddSeconds(seconds)
+        Do Until cond()
+            If Date.Now > until Then Throw New TimeoutException()
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Public Function ReadSjis(file As String) As String
+        Return IO.File.ReadAllText(file, Text.Encoding.GetEncoding(932))
+    End Function
+
+    Public Sub WriteSjis(file As String, txt As String)
+        IO.File.WriteAllText(file, txt, Text.Encoding.GetEncoding(932))
+    End Sub
+End Module
