@@ -104,9 +104,11 @@ Public Class DorlelinCalc
                         x = (Short.Parse(x) / Short.Parse(o)).ToString
                 End Select
 
-                ' The saved operand comes back as o, to meet x at the next operator.
+                ' A saved operand is the left one: it comes back as x, and the result waits in o
+                ' for the next operator.
                 If wstack.Count > 0 Then
-                    o = wstack.Pop
+                    o = x
+                    x = wstack.Pop
                 Else
                     o = ""
                 End If

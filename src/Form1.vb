@@ -357,7 +357,7 @@ Public Class Form1
             IO.Directory.CreateDirectory("mapinfo")
         End If
         If Not IO.Directory.Exists(sFpass & "mapinfo\halloween") Then
-            IO.Directory.CreateDirectory("mapinfo\halloween")
+            IO.Directory.CreateDirectory(sFpass & "mapinfo\halloween")
         End If
 
         If Not IO.Directory.Exists(sFpass & "questcount") Then
@@ -1402,7 +1402,7 @@ Public Class Form1
                 End If
             Loop
 
-            Dim tw As New IO.StreamWriter(sFpass & "btext_.dat", False,
+            Dim tw As New IO.StreamWriter(sFpass & "btext.dat", False,
                 System.Text.Encoding.GetEncoding("shift_jis"))
             For Each bstr As String In Me.BottomList.Items
                 If bstr = " " Then Continue For

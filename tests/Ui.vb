@@ -4,16 +4,33 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Runs a test as the program runs: on a UI thread of its own (the default form instances of
-''' My.Forms belong to their thread), with an empty temporary data folder as the current directory.
+''' Runs a test as the program runs: on one UI thread (Mono posts every awaited continuation to the
+''' first thread that made a control), with an empty temporary data folder as the current directory
+''' and a new main window.
 ''' </summary>
 Public Module Ui
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+
+    Private ReadOnly uiThread As Thread = StartUiThread()
+
+    Private Function StartUiThread() As Thread
+        Dim t As New Thread(
+            Sub()
+                For Each item In work.GetConsumingEnumerable()
+                    item()
+                Next
+            End Sub) With {.IsBackground = True}
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        Return t
+    End Function
 
     Public Sub Run(body As Action(Of String))
         Dim dir As String = Path.Combine(Path.GetTempPath(), "canalyze-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Dim err As ExceptionDispatchInfo = Nothing
-        Dim t As New Thread(
+        Dim done As New ManualResetEventSlim()
+        work.Add(
             Sub()
                 Dim old As String = Environment.CurrentDirectory
                 Environment.CurrentDirectory = dir
@@ -25,12 +42,12 @@ Public Module Ui
                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                         f.Dispose()
                     Next
+                    CAnalyze.My.MyProject.Forms.Form1 = Nothing
                     Environment.CurrentDirectory = old
+                    done.Set()
                 End Try
             End Sub)
-        t.SetApartmentState(ApartmentState.STA)
-        t.Start()
-        t.Join()
+        done.Wait()
         If err IsNot Nothing Then err.Throw()
     End Sub
 
@@ -106,6 +123,45 @@ Public Module Ui
             Thread.Sleep(10)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Clicks a button, check box or menu item as the user does (its OnClick), on any tab.
+    ''' </summary>
+    Public Sub Press(target As Object)
+        Invoke(target, "OnClick", EventArgs.Empty)
+    End Sub
+
+    Public Sub DoubleClick(target As Control)
+        Invoke(target, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+    Public Sub Key(target As Control, k As Keys)
+        Invoke(target, "OnKeyDown", New KeyEventArgs(k))
+    End Sub
+
+    Private Sub Invoke(target As Object, handler As String, e As EventArgs)
+        target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>
+    ''' The open window of this kind, or Nothing.
+    ''' </summary>
+    Public Function Win(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault()
+    End Function
+
+    ''' <summary>
+    ''' Serves the folder through the stand-in server, set as the proxy in http_proxy (which
+    ''' HttpClient reads at each request); Stop ends it.
+    ''' </summary>
+    Public Function Serve(folder As String) As Net.Sockets.TcpListener
+        Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
+        probe.Stop()
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
+        Return Global.UpdateServer.UpdateServer.Start(port, folder)
+    End Function
 
     Public Function ReadSjis(file As String) As String
         Return IO.File.ReadAllText(file, Text.Encoding.GetEncoding(932))
