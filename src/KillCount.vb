@@ -337,7 +337,7 @@ Public Class KillCount
         LB_Count.Columns(1).Width = LB_Count.Width - 245
     End Sub
 
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs)
+    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles LB_Count.ColumnClick
         Me.LB_Count.ListViewItemSorter = New ListViewItemComparer(e.Column)
     End Sub
     Private Sub ManualMVPcount()
@@ -369,7 +369,7 @@ Public Class KillCount
 
     Private Sub BTN_AddTarget_Click(sender As Object, e As EventArgs) Handles BTN_AddTarget.Click
         If TB_ctarget.Text <> "" Then
-            If Not cTargetList.Contains(TB_ctarget.Text) Then
+            If Not LB_ctarget.Items.Contains(TB_ctarget.Text) Then
                 LB_ctarget.Items.Add(TB_ctarget.Text)
             End If
             LB_ctarget.Sorted = True

@@ -100,8 +100,8 @@ Public Class Questlimit
 
         ''''''''''''
         '' Setting Initial
-        CB_shiftWeekly.Checked = (Form1.MeOpt.GetString("QC_SHIFT_DAILY") = "1")
-        CB_ShiftDayly.Checked = (Form1.MeOpt.GetString("QC_SHIFT_WEEKLY") = "1")
+        CB_shiftWeekly.Checked = (Form1.MeOpt.GetString("QC_SHIFT_WEEKLY") = "1")
+        CB_ShiftDayly.Checked = (Form1.MeOpt.GetString("QC_SHIFT_DAILY") = "1")
 
         'マスターリスト読み込み
         LoadMotherQuestlist()
@@ -331,9 +331,9 @@ Public Class Questlimit
                 'typeが1、周期が2以上なら周期数に応じて進捗をいじる
                 If gtType = "1" And gtinterval > 1 Then
                     '既存データがあるか？
-                    If CurrentCharaQuest.isExistKey(se) = True Then
+                    If CurrentCharaQuest.isExistKey(gtq) = True Then
                         '既存進捗を問い合わせ
-                        gtprogress = CurrentCharaQuest.Getstatestr(se)
+                        gtprogress = CurrentCharaQuest.Getstatestr(gtq)
 
                         'ダミー取得が0/0ではなく""をとるなら循環処理に
                         If gtprogress = "" Then gtprogress = "0/1"
@@ -436,7 +436,7 @@ Public Class Questlimit
 
         wPath = Directory.GetCurrentDirectory() & "\"
 
-        MotherList.SaveNewOpt(wPath & "quests.dat")
+        MotherList.SaveNewOpt(wPath & "questlist.dat")
 
     End Sub
 
@@ -507,7 +507,7 @@ Public Class Questlimit
                 Dim tgttime As Date
 
                 '終了日時が本当にdatetime変換可能かテスト
-                If Date.TryParse(tgtrow.Cells(1).Value, tgttime) Then
+                If Date.TryParse(Convert.ToString(tgtrow.Cells(1).Value), tgttime) Then
                     'クエストの遷移状態を取得
                     Dim targetid As Object = tgtrow.Cells(0).Value
                     wQuestid = MotherList.GetIDnamebyQuestname(targetid)

@@ -163,6 +163,27 @@ Public Module Ui
         Return Global.UpdateServer.UpdateServer.Start(port, folder)
     End Function
 
+    Private clock As Integer
+
+    ''' <summary>
+    ''' A time later than any before, as the watcher hands each helper the time of a new read.
+    ''' </summary>
+    Public Function Later() As Date
+        clock += 1
+        Return Date.Now.AddMinutes(clock)
+    End Function
+
+    ''' <summary>
+    ''' Ends the program's windows and starts the main window again in the same data folder.
+    ''' </summary>
+    Public Function Restart() As CAnalyze.Form1
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        CAnalyze.My.MyProject.Forms.Form1 = Nothing
+        Return StartMain()
+    End Function
+
     Public Function ReadSjis(file As String) As String
         Return IO.File.ReadAllText(file, Text.Encoding.GetEncoding(932))
     End Function
