@@ -962,6 +962,7 @@ Public Class Form1
                 wCALFO.Show()
             Catch ex As Exception
                 wCALFO = New CALFO()
+                loadTraps()
                 wCALFO.Show()
             End Try
 

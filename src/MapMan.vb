@@ -295,7 +295,7 @@ ENDLINE:
         sobj = DGV.SelectedRows(0)
         Dim frm As New SetObjIcon(sobj, Me)
         frm.StartPosition = FormStartPosition.CenterParent
-        If frm.ShowDialog() Then
+        If frm.ShowDialog() = DialogResult.OK Then
             If DGV.SelectedRows(0).Cells(0).Value <> frm.TB_name.Text Then
                 ' Column 0 holds the object id and is made writable before a rename is written.
                 DGV.Columns(0).ReadOnly = False
@@ -352,7 +352,7 @@ ENDLINE:
         If tgtrow Is Nothing Then tgtrow = New DataGridViewRow
         frm = New SetObjIcon(tgtrow, Me)
         frm.StartPosition = FormStartPosition.CenterParent
-        If frm.ShowDialog() Then
+        If frm.ShowDialog() = DialogResult.OK Then
             If DGV.SelectedRows(0).Cells(0).Value <> frm.TB_name.Text Then
                 DGV.SelectedRows(0).Cells(0).ReadOnly = False
                 DGV.SelectedRows(0).Cells(0).Value = frm.TB_name.Text
@@ -489,7 +489,7 @@ ENDLINE:
         If tgtrow Is Nothing Then tgtrow = New DataGridViewRow
         frm = New SetObjIcon(tgtrow, Me)
         frm.StartPosition = FormStartPosition.CenterParent
-        If frm.ShowDialog() Then
+        If frm.ShowDialog() = DialogResult.OK Then
             If DGV.SelectedRows(0).Cells(0).Value <> frm.TB_name.Text Then
                 DGV.SelectedRows(0).Cells(0).ReadOnly = False
                 DGV.SelectedRows(0).Cells(0).Value = frm.TB_name.Text

@@ -337,6 +337,7 @@ Public Class MapWin
                 px = xw
                 py = yw
                 LoadMapobj(mapn)
+                UpdateMM()
             End If
 
             If t <> "" Then

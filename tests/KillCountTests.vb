@@ -16,15 +16,6 @@ Public Class KillCountTests
         Return Ui.Win(Of KillCount)()
     End Function
 
-    Private Shared Sub Feed(kc As KillCount, ParamArray lines() As String)
-        Form1Of().Readbuf.Text = String.Join(vbCrLf, lines) & vbCrLf
-        kc.execUpdate(Ui.Later())
-    End Sub
-
-    Private Shared Function Form1Of() As Form1
-        Return CAnalyze.My.MyProject.Forms.Form1
-    End Function
-
     Private Shared Function Rows(kc As KillCount) As String()
         Return kc.LB_Count.Items.Cast(Of ListViewItem).
             Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(x) x.Text))).
@@ -36,12 +27,12 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir)
-                Feed(kc, String.Format(Kill, "Q1", "ポリン", 1, 3), String.Format(Kill, "Q1", "ポリン", 2, 3),
-                     "[Q2]クエストの [ルナティック]モンスターを倒しました。", "(1/1)")
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 1, 3), String.Format(Kill, "Q1", "ポリン", 2, 3),
+                     "[Q2]クエストの [ルナティック]モンスターを倒しました。", "(1/1)"))
                 Assert.Equal({"|Q1|ポリン|3|2", "済|Q2|ルナティック|1|1"}, Rows(kc))
-                Feed(kc, String.Format(Kill, "Q1", "ポリン", 3, 3))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 3, 3)))
                 Assert.Equal({"済|Q1|ポリン|3|3", "済|Q2|ルナティック|1|1"}, Rows(kc))
-                Feed(kc, String.Format(Kill, "Q1", "ポリン", 1, 3))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 1, 3)))
                 Assert.Equal({"済|Q1|ポリン|3|3", "済|Q2|ルナティック|1|1"}, Rows(kc))
                 kc.execUpdate(Date.MinValue)
                 Assert.Equal(2, kc.LB_Count.Items.Count)
@@ -53,11 +44,11 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir, "Alice")
-                Feed(kc, "Alice : 討伐：オシリス", "Bob : 討伐：バフォメット")
+                kc.execUpdate(Ui.Chat("Alice : 討伐：オシリス", "Bob : 討伐：バフォメット"))
                 Assert.Equal({"済|手動登録|オシリス|1|1"}, Rows(kc))
-                Feed(kc, "Bob : 討伐リセット")
+                kc.execUpdate(Ui.Chat("Bob : 討伐リセット"))
                 Assert.Single(Rows(kc))
-                Feed(kc, "Alice : 討伐リセット")
+                kc.execUpdate(Ui.Chat("Alice : 討伐リセット"))
                 Assert.Empty(Rows(kc))
             End Sub)
     End Sub
@@ -67,7 +58,7 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir, "Alice")
-                Feed(kc, "Alice(prt_fild08) : 120, 85", "おめでとうございます、MVPです！！", "Alice(moc_fild12) : 45, 300", "Alice(prt_maze03) : 100, 120")
+                kc.execUpdate(Ui.Chat("Alice(prt_fild08) : 120, 85", "おめでとうございます、MVPです！！", "Alice(moc_fild12) : 45, 300", "Alice(prt_maze03) : 100, 120"))
                 Assert.Equal({"済|独自討伐|バフォメット|1|1"}, Rows(kc))
             End Sub)
     End Sub
@@ -77,9 +68,9 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir)
-                Feed(kc, String.Format(Kill, "ポリン討伐", "ポリン", 2, 5))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "ポリン討伐", "ポリン", 2, 5)))
                 Assert.Equal({"|ポリン討伐|ポリン|5|2"}, Rows(kc))
-                Feed(kc, String.Format(Kill, "ポリン討伐", "ポリン", 1, 5))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "ポリン討伐", "ポリン", 1, 5)))
                 Assert.Equal({"|ドロップス討伐|ドロップス|10|0", "|ポリン討伐|ポリン|5|1"}, Rows(kc))
             End Sub)
     End Sub
@@ -92,19 +83,19 @@ Public Class KillCountTests
                 Dim counted = Function(m As String) If(File.Exists(dir & "questcount/" & m & ".txt"), File.ReadAllLines(dir & "questcount/" & m & ".txt").Length, 0)
                 Dim kills = {"Alice : 討伐リセット", String.Format(Kill, "A", "ポリン", 2, 2), String.Format(Kill, "B", "ドロップス", 1, 1)}
                 kc.LB_ctarget.Items.Add("ポリン")
-                Feed(kc, kills)
+                kc.execUpdate(Ui.Chat(kills))
                 Assert.Equal(0, counted("ポリン") + counted("ドロップス"))
                 kc.CB_Autolog.Checked = True
                 kc.RB_Listed.Checked = True
-                Feed(kc, kills)
+                kc.execUpdate(Ui.Chat(kills))
                 Assert.Equal({1, 0}, {counted("ポリン"), counted("ドロップス")})
                 kc.RB_Count1.Checked = True
-                Feed(kc, kills)
+                kc.execUpdate(Ui.Chat(kills))
                 Assert.Equal({1, 1}, {counted("ポリン"), counted("ドロップス")})
                 kc.RB_countAll.Checked = True
-                Feed(kc, kills)
+                kc.execUpdate(Ui.Chat(kills))
                 Assert.Equal({2, 2}, {counted("ポリン"), counted("ドロップス")})
-                Feed(kc, kills(1), String.Format(Kill, "C", "ポリン", 1, 2))
+                kc.execUpdate(Ui.Chat(kills(1), String.Format(Kill, "C", "ポリン", 1, 2)))
                 Ui.Press(kc.BTN_Logging)
                 Assert.Equal({3, 3}, {counted("ポリン"), counted("ドロップス")})
             End Sub)
@@ -132,7 +123,7 @@ Public Class KillCountTests
                 Assert.Single(File.ReadAllLines(dir & "questcount/ポリン.txt"))
                 Ui.Press(kc.BTN_Deltarget)
                 Assert.Equal({"ルナティック"}, kc.LB_ctarget.Items.Cast(Of String))
-                Feed(kc, String.Format(Kill, "Q", "ドロップス", 1, 3))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "Q", "ドロップス", 1, 3)))
                 kc.LB_Count.Items(0).Selected = True
                 Ui.Press(kc.TSMI_TargetAdd)
                 Assert.Equal({"ドロップス", "ルナティック"}, kc.LB_ctarget.Items.Cast(Of String))
@@ -144,7 +135,7 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir)
-                Feed(kc, String.Format(Kill, "B", "ポリン", 1, 3), String.Format(Kill, "A", "ルナティック", 1, 2))
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "B", "ポリン", 1, 3), String.Format(Kill, "A", "ルナティック", 1, 2)))
                 Dim raise = GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 raise.Invoke(kc.LB_Count, {New ColumnClickEventArgs(1)})
                 Assert.Equal({"A", "B"}, kc.LB_Count.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
@@ -158,7 +149,7 @@ Public Class KillCountTests
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir)
-                Dim f = Form1Of()
+                Dim f = CAnalyze.My.MyProject.Forms.Form1
                 Dim add = Function(map As String, mvp As String) Ui.Dialogs(
                     Sub() Ui.Press(kc.BTN_MVPItemAdd),
                     Function(d)
@@ -184,7 +175,7 @@ Public Class KillCountTests
                 kc.TDGV_MapvsMvp.ClearSelection()
                 kc.TDGV_MapvsMvp.Rows(0).Selected = True
                 Ui.Press(kc.BTN_ManCount)
-                Feed(kc, Ui.ReadSjis(dir & "Chat/Chat.txt"))
+                kc.execUpdate(Ui.Chat(Ui.ReadSjis(dir & "Chat/Chat.txt")))
                 Assert.Equal({"済|独自討伐|バフォメット|1|1"}, Rows(kc))
             End Sub)
     End Sub

@@ -19,11 +19,6 @@ Public Class QuestlimitTests
         Return Ui.Win(Of Questlimit)()
     End Function
 
-    Private Shared Sub Feed(q As Questlimit, ParamArray lines() As String)
-        CAnalyze.My.MyProject.Forms.Form1.Readbuf.Text = String.Join(vbCrLf, lines) & vbCrLf
-        q.execUpdate(Ui.Later())
-    End Sub
-
     Private Shared Function Day(n As Integer) As String
         Return CStr(Date.Today.AddDays(n))
     End Function
@@ -42,13 +37,13 @@ Public Class QuestlimitTests
         Ui.Run(
             Sub(dir)
                 Dim q = Open(dir)
-                Feed(q, "メモリアルダンジョン[MD0] に入場しました : 仲間(Alice)",
+                q.execUpdate(Ui.Chat("メモリアルダンジョン[MD0] に入場しました : 仲間(Alice)",
                      "C:\Game\Chat\Chat.txt に保存しました。",
                      "メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)",
                      "仲間パーティーのAliceパーティー員がMD2に入場します",
                      "仲間パーティーのAliceがMD3に入場した",
                      "Q4 クエストが削除されました。",
-                     "メモリアルダンジョン[MD0] に入場しました : 仲間(Bob)")
+                     "メモリアルダンジョン[MD0] に入場しました : 仲間(Bob)"))
                 Assert.Equal("Alice", q.CB_QCharaList.SelectedItem)
                 Dim saved = Ui.ReadSjis(dir & "charaquest/Alice.dat").Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
                 Assert.Equal({"MD1表示," & Day(0) & ",,,", "MD2表示," & Day(0) & ",,,", "MD3表示," & Day(0) & ",,,", "Q4表示," & Day(0) & ",1/3,,"}, saved.OrderBy(Function(x) x))
@@ -57,7 +52,7 @@ Public Class QuestlimitTests
                     Application.DoEvents()
                     Threading.Thread.Sleep(20)
                 Next
-                Feed(q, "Q4 クエストが削除されました。")
+                q.execUpdate(Ui.Chat("Q4 クエストが削除されました。"))
                 Assert.Contains("Q4表示," & Day(0) & ",2/3,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
             End Sub)
     End Sub
@@ -71,7 +66,7 @@ Public Class QuestlimitTests
                     "Q4表示," & Day(-8) & ",3/3,,", "Q5表示," & Day(0) & ",2/3,,") & vbCrLf)
                 q.CB_QCharaList.SelectedItem = "Alice"
                 Assert.Equal({"MD1表示::待", "MD2表示::", "MD3表示::待", "Q4表示::", "Q5表示:2/3:"}, States(q))
-                Feed(q, "メモリアルダンジョン[Q5] に入場しました : 仲間(Alice)")
+                q.execUpdate(Ui.Chat("メモリアルダンジョン[Q5] に入場しました : 仲間(Alice)"))
                 Assert.Contains("Q5表示:3/3:待", States(q))
             End Sub)
     End Sub
@@ -150,7 +145,7 @@ Public Class QuestlimitTests
         Ui.Run(
             Sub(dir)
                 Dim q = Open(dir)
-                Feed(q, "セキュリティ番号は188番です")
+                q.execUpdate(Ui.Chat("セキュリティ番号は188番です"))
                 Assert.Equal("188", Clipboard.GetText())
             End Sub)
     End Sub

@@ -163,6 +163,14 @@ Public Module Ui
         Return Global.UpdateServer.UpdateServer.Start(port, folder)
     End Function
 
+    ''' <summary>
+    ''' Puts the chat lines in Form1.Readbuf, as the watcher does, and gives the time of that read.
+    ''' </summary>
+    Public Function Chat(ParamArray lines() As String) As Date
+        CAnalyze.My.MyProject.Forms.Form1.Readbuf.Text = String.Join(vbCrLf, lines) & vbCrLf
+        Return Later()
+    End Function
+
     Private clock As Integer
 
     ''' <summary>
