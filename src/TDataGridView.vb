@@ -75,7 +75,7 @@ Public Class TDataGridView
         Clipboard.SetText(Me.Item(tx, ty).Value)
     End Sub
     Private Sub PasteCell(tx As Integer, ty As Integer)
-        Me.Item(tx, ty).Value = Clipboard.GetText(TextDataFormat.CommaSeparatedValue)
+        Me.Item(tx, ty).Value = Clipboard.GetText()
     End Sub
 
     Public Function GetWidth() As Integer

@@ -151,17 +151,23 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Serves the folder through the stand-in server, set as the proxy in http_proxy (which
-    ''' HttpClient reads at each request); Stop ends it.
+    ''' Runs body while the stand-in server serves the folder, set as the proxy in http_proxy (which
+    ''' HttpClient reads at each request); body gets the server's own address. The proxy setting
+    ''' stays, pointing at the stopped server.
     ''' </summary>
-    Public Function Serve(folder As String) As Net.Sockets.TcpListener
+    Public Sub Serve(folder As String, body As Action(Of String))
         Dim probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
-        Return Global.UpdateServer.UpdateServer.Start(port, folder)
-    End Function
+        Dim server = Global.UpdateServer.UpdateServer.Start(port, folder)
+        Try
+            body("http://127.0.0.1:" & port & "/")
+        Finally
+            server.Stop()
+        End Try
+    End Sub
 
     ''' <summary>
     ''' Puts the chat lines in Form1.Readbuf, as the watcher does, and gives the time of that read.

@@ -34,26 +34,24 @@ Public Class UpdateCheckTests
                     "questlist.txt", "#questlist=2" & vbCrLf & "新クエスト,0,1,新クエスト表示,,1," & vbCrLf,
                     "mvplist_ver.txt", "#mvplistver=3",
                     "mvplist.txt", "#mvplist=3" & vbCrLf & "new_map = 新MVP" & vbCrLf)
-                Dim server = Ui.Serve(dir & "server")
-                Try
-                    Dim f = Ui.StartMain()
-                    Assert.Equal({"更新終了しました。再起動してください。"}, Check(f))
-                    Assert.Equal("新Versionアプリ あり：Ver1001", f.LBL_ExistNewver.Text)
-                    Assert.Contains("12345,新アイテム,100,5,,", Ui.ReadSjis(dir & "itemlist.dat"))
-                    Assert.Contains("501,赤ポーション", Ui.ReadSjis(dir & "itemlist.dat"))
-                    Assert.Contains("新クエスト,0,1,新クエスト表示,,1,", Ui.ReadSjis(dir & "questlist.dat"))
-                    Assert.Contains("new_map = 新MVP", Ui.ReadSjis(dir & "mvplist.dat"))
-                    Assert.Contains("prt_maze03 = バフォメット", Ui.ReadSjis(dir & "mvplist.dat"))
-                    Dim ini = Ui.ReadSjis(dir & "CAnalyze.ini")
-                    Assert.Contains("VER_ITEM = 2", ini)
-                    Assert.Contains("VER_BOTTOM = 1", ini)
-                    Assert.Contains("VER_QUESTLIST = 2", ini)
-                    Assert.Contains("VER_MVPLIST = 3", ini)
+                Ui.Serve(dir & "server",
+                    Sub(url)
+                        Dim f = Ui.StartMain()
+                        Assert.Equal({"更新終了しました。再起動してください。"}, Check(f))
+                        Assert.Equal("新Versionアプリ あり：Ver1001", f.LBL_ExistNewver.Text)
+                        Assert.Contains("12345,新アイテム,100,5,,", Ui.ReadSjis(dir & "itemlist.dat"))
+                        Assert.Contains("501,赤ポーション", Ui.ReadSjis(dir & "itemlist.dat"))
+                        Assert.Contains("新クエスト,0,1,新クエスト表示,,1,", Ui.ReadSjis(dir & "questlist.dat"))
+                        Assert.Contains("new_map = 新MVP", Ui.ReadSjis(dir & "mvplist.dat"))
+                        Assert.Contains("prt_maze03 = バフォメット", Ui.ReadSjis(dir & "mvplist.dat"))
+                        Dim ini = Ui.ReadSjis(dir & "CAnalyze.ini")
+                        Assert.Contains("VER_ITEM = 2", ini)
+                        Assert.Contains("VER_BOTTOM = 1", ini)
+                        Assert.Contains("VER_QUESTLIST = 2", ini)
+                        Assert.Contains("VER_MVPLIST = 3", ini)
 
-                    Assert.Equal({"最新バージョンです。"}, Check(f))
-                Finally
-                    server.Stop()
-                End Try
+                        Assert.Equal({"最新バージョンです。"}, Check(f))
+                    End Sub)
             End Sub)
     End Sub
 
@@ -67,17 +65,15 @@ Public Class UpdateCheckTests
                     "ver_bottom.txt", "VER_BOTTOM=2",
                     "btext.txt", "#btext=2" & vbCrLf & "ハイ" & vbCrLf & "シャープ" & vbCrLf,
                     "questlist_ver.txt", "#questlistver=2")
-                Dim server = Ui.Serve(dir & "server")
-                Try
-                    Dim f = Ui.StartMain()
-                    Assert.Equal({"更新終了しました。再起動してください。"}, Check(f))
-                    Assert.Equal("シャープ" & vbCrLf & "強固な" & vbCrLf & "オブアビリティ" & vbCrLf & "ハイ" & vbCrLf, Ui.ReadSjis(dir & "btext.dat"))
-                    Dim ini = Ui.ReadSjis(dir & "CAnalyze.ini")
-                    Assert.Contains("VER_BOTTOM = 2", ini)
-                    Assert.Contains("VER_QUESTLIST = 1", ini)
-                Finally
-                    server.Stop()
-                End Try
+                Ui.Serve(dir & "server",
+                    Sub(url)
+                        Dim f = Ui.StartMain()
+                        Assert.Equal({"更新終了しました。再起動してください。"}, Check(f))
+                        Assert.Equal("シャープ" & vbCrLf & "強固な" & vbCrLf & "オブアビリティ" & vbCrLf & "ハイ" & vbCrLf, Ui.ReadSjis(dir & "btext.dat"))
+                        Dim ini = Ui.ReadSjis(dir & "CAnalyze.ini")
+                        Assert.Contains("VER_BOTTOM = 2", ini)
+                        Assert.Contains("VER_QUESTLIST = 1", ini)
+                    End Sub)
             End Sub)
     End Sub
 
@@ -85,7 +81,7 @@ Public Class UpdateCheckTests
     Public Sub WithoutAServerTheCheckFailsAndTheButtonComesBack()
         Ui.Run(
             Sub(dir)
-                Ui.Serve(dir & "server").Stop()
+                Ui.Serve(dir & "server", Sub(url) Return)
                 Dim f = Ui.StartMain()
                 Assert.Equal({"更新失敗。"}, Check(f))
             End Sub)
