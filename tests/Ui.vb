@@ -39,10 +39,7 @@ Public Module Ui
                 Catch ex As Exception
                     err = ExceptionDispatchInfo.Capture(ex)
                 Finally
-                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                        f.Dispose()
-                    Next
-                    CAnalyze.My.MyProject.Forms.Form1 = Nothing
+                    EndWindows()
                     Environment.CurrentDirectory = old
                     done.Set()
                 End Try
@@ -191,12 +188,16 @@ Public Module Ui
     ''' Ends the program's windows and starts the main window again in the same data folder.
     ''' </summary>
     Public Function Restart() As CAnalyze.Form1
+        EndWindows()
+        Return StartMain()
+    End Function
+
+    Private Sub EndWindows()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
         CAnalyze.My.MyProject.Forms.Form1 = Nothing
-        Return StartMain()
-    End Function
+    End Sub
 
     Public Function ReadSjis(file As String) As String
         Return IO.File.ReadAllText(file, Text.Encoding.GetEncoding(932))
