@@ -145,7 +145,7 @@ Public Class KillCountTests
     End Sub
 
     <Fact>
-    Public Sub TheMvpTableAddsThroughItsDialogDeletesSavesAndCountsByHand()
+    Public Sub TheMvpTableAddsThroughItsDialogIsSearchedDeletesSavesAndCountsByHand()
         Ui.Run(
             Sub(dir)
                 Dim kc = Open(dir)
@@ -163,6 +163,15 @@ Public Class KillCountTests
                 Assert.Equal({"MVP情報の追加"}, add("gef_dun02", "ドッペルゲンガー"))
                 Assert.Equal("ドッペルゲンガー", f.MVPlist.GetString("gef_dun02"))
                 kc.TABC_killcount.SelectedTab = kc.TabPage3
+                kc.TDGV_MapvsMvp.ClearSelection()
+                kc.TB_ctarget2.Text = "ゲンガー"
+                Ui.Press(kc.BTN_tgtSearch2)
+                Assert.True(kc.TDGV_MapvsMvp.Rows(2).Selected)
+                kc.TB_ctarget2.Text = "バフォ"
+                Assert.Empty(Ui.Dialogs(Sub() Ui.Press(kc.BTN_tgtSearch2)))
+                Assert.True(kc.TDGV_MapvsMvp.Rows(0).Selected)
+                kc.TB_ctarget2.Text = "ない"
+                Assert.Equal({"該当なし"}, Ui.Dialogs(Sub() Ui.Press(kc.BTN_tgtSearch2)))
                 kc.TDGV_MapvsMvp.ClearSelection()
                 kc.TDGV_MapvsMvp.Rows(1).Selected = True
                 Ui.Press(kc.BTN_MVPDelete)
