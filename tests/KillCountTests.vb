@@ -136,10 +136,9 @@ Public Class KillCountTests
             Sub(dir)
                 Dim kc = Open(dir)
                 kc.execUpdate(Ui.Chat(String.Format(Kill, "B", "ポリン", 1, 3), String.Format(Kill, "A", "ルナティック", 1, 2)))
-                Dim raise = GetType(ListView).GetMethod("OnColumnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                raise.Invoke(kc.LB_Count, {New ColumnClickEventArgs(1)})
+                Ui.Invoke(kc.LB_Count, "OnColumnClick", New ColumnClickEventArgs(1))
                 Assert.Equal({"A", "B"}, kc.LB_Count.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-                raise.Invoke(kc.LB_Count, {New ColumnClickEventArgs(2)})
+                Ui.Invoke(kc.LB_Count, "OnColumnClick", New ColumnClickEventArgs(2))
                 Assert.Equal({"B", "A"}, kc.LB_Count.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
             End Sub)
     End Sub

@@ -92,8 +92,7 @@ Public Class MapTests
                 Assert.Equal({"地図上の自キャラ位置を左クリックしてください。"}, Ui.Dialogs(Sub() Ui.Press(m.BTM_ASize)))
                 Dim w = CAnalyze.My.MyProject.Forms.Form1.wMap
                 Dim x = w.Width \ 3, y = w.Height \ 4
-                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                    Invoke(w, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+                Ui.Invoke(w, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
                 Assert.Equal({CInt(120 * w.Width / x), CInt(90 * w.Height / (w.Height - y))}, {CInt(m.TB_W.Text), CInt(m.TB_H.Text)})
                 Assert.True(m.RB1.Checked)
                 Assert.StartsWith("size," & m.TB_W.Text & "," & m.TB_H.Text & ",", Ui.ReadSjis(dir & "mapinfo/_map01.dat"))

@@ -136,7 +136,10 @@ Public Module Ui
         Invoke(target, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
-    Private Sub Invoke(target As Object, handler As String, e As EventArgs)
+    ''' <summary>
+    ''' Raises a control's event as the user's action does, through its protected handler (OnClick, ...).
+    ''' </summary>
+    Public Sub Invoke(target As Object, handler As String, e As EventArgs)
         target.GetType().GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
     End Sub
 
