@@ -394,6 +394,10 @@ Public Class Form1
         Else
             Me.wKCount.CB_Autolog.Checked = False
         End If
+        Call LoadCtarget()
+        Me.wKCount.RB_Listed.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "0")
+        Me.wKCount.RB_countAll.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "1")
+        Me.wKCount.RB_Count1.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "2")
 
         curCharaname = ""
 

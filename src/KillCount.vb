@@ -192,10 +192,10 @@ Public Class KillCount
             End If
             ' A "[" line that does not end with ")" is treated as wrapped and joined with the next
             ' line. If that next line does not end with ")" either, nothing is joined and it is
-            ' processed on its own in the next pass.
+            ' processed on its own in the next pass; at the end of the text nothing is joined.
             If orgline.StartsWith("[") And Not orgline.EndsWith(")") Then
                 cline = s.ReadLine()
-                If Not cline.EndsWith(")") Then
+                If cline Is Nothing OrElse Not cline.EndsWith(")") Then
                     Continue Do
                 End If
                 line = orgline + cline

@@ -40,6 +40,16 @@ Public Class KillCountTests
     End Sub
 
     <Fact>
+    Public Sub AnUnclosedBracketLineAtTheEndIsNotJoinedAndTheLinesBeforeItCount()
+        Ui.Run(
+            Sub(dir)
+                Dim kc = Open(dir)
+                kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 1, 3), "[お知らせ]まもなくメンテナンスを開始します。"))
+                Assert.Equal({"|Q1|ポリン|3|1"}, Rows(kc))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ManualKillsAndResetComeOnlyFromRegisteredCharacters()
         Ui.Run(
             Sub(dir)
@@ -127,6 +137,23 @@ Public Class KillCountTests
                 kc.LB_Count.Items(0).Selected = True
                 Ui.Press(kc.TSMI_TargetAdd)
                 Assert.Equal({"ドロップス", "ルナティック"}, kc.LB_ctarget.Items.Cast(Of String))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CountTargetsAndTheModeSurviveASessionThatNeverOpensTheWindow()
+        Ui.Run(
+            Sub(dir)
+                Dim kc = Open(dir)
+                kc.TB_ctarget.Text = "ポリン"
+                Ui.Press(kc.BTN_AddTarget)
+                kc.RB_Count1.Checked = True
+                Ui.Press(CAnalyze.My.MyProject.Forms.Form1.M_End)
+                Ui.Press(Ui.Restart().M_End)
+                Ui.Restart().CB_KCount.Checked = True
+                kc = Ui.Win(Of KillCount)()
+                Assert.Equal({"ポリン"}, kc.LB_ctarget.Items.Cast(Of String))
+                Assert.True(kc.RB_Count1.Checked)
             End Sub)
     End Sub
 
