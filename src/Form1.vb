@@ -398,6 +398,8 @@ Public Class Form1
         Me.wKCount.RB_Listed.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "0")
         Me.wKCount.RB_countAll.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "1")
         Me.wKCount.RB_Count1.Checked = (MeOpt.GetString("KCW_AUTOLOG_ALL") = "2")
+        Me.wQuest.CB_ShiftDayly.Checked = (MeOpt.GetString("QC_SHIFT_DAILY") = "1")
+        Me.wQuest.CB_shiftWeekly.Checked = (MeOpt.GetString("QC_SHIFT_WEEKLY") = "1")
 
         curCharaname = ""
 
@@ -1529,6 +1531,7 @@ Public Class Form1
             Me.LB_Charname.Items.Add(New CharacterInfo(TB_NewChar.Text))
         End If
         saveUserName()
+        Me.wQuest.UpdateCharalist()
     End Sub
 
     Private Sub BTN_DelChar_Click(sender As Object, e As EventArgs) Handles BTN_DelChar.Click
@@ -1540,6 +1543,7 @@ Public Class Form1
     Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles BTN_CAuto.Click
         Call SearchCharname()
         Call saveUserName()
+        Me.wQuest.UpdateCharalist()
     End Sub
 
     Private Sub SearchCharname()

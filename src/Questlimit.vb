@@ -192,7 +192,7 @@ Public Class Questlimit
                 ' the read-ahead line is handled on its own in the next pass.
                 If (curstr.StartsWith("メモリアルダンジョン") And Not curstr.EndsWith(")")) Then
                     tstr = cci.ReadLine
-                    If tstr.EndsWith(")") Then
+                    If tstr IsNot Nothing AndAlso tstr.EndsWith(")") Then
                         [cstr] = curstr & tstr
                     Else
                         Continue While
@@ -301,11 +301,11 @@ Public Class Questlimit
     End Function
 
     ''' <summary>
-    ''' mode is not stored. Only the name is queued, so all four ResultState kinds are recorded the
-    ''' same way.
+    ''' mode is not stored. Only the name is queued, once, so all four ResultState kinds are recorded
+    ''' the same way.
     ''' </summary>
     Private Sub setQuestItem(ByVal quest As String, ByVal mode As Integer)
-        dtt.Add(quest)
+        If Not dtt.Contains(quest) Then dtt.Add(quest)
     End Sub
 
 
@@ -342,6 +342,8 @@ Public Class Questlimit
 
                         If Integer.Parse(gtprogress) < gtinterval Then
                             gtprogress = (Integer.Parse(gtprogress) + 1).ToString & "/" & gtinterval.ToString
+                        Else
+                            gtprogress = gtprogress & "/" & gtinterval.ToString
                         End If
                     Else
                         gtprogress = "1/" & gtinterval.ToString
@@ -502,14 +504,13 @@ Public Class Questlimit
         Dim wQuestid As String
 
         If TDGV_QList.Rows.Count > 0 Then
-            For i As Integer = 0 To TDGV_QList.Rows.Count - 1
-                Dim tgtrow As DataGridViewRow = TDGV_QList.Rows(i)
+            For Each tgtrow As DataRow In CurrentCharaQuest.Rows
                 Dim tgttime As Date
 
                 '終了日時が本当にdatetime変換可能かテスト
-                If Date.TryParse(Convert.ToString(tgtrow.Cells(1).Value), tgttime) Then
+                If Date.TryParse(Convert.ToString(tgtrow(1)), tgttime) Then
                     'クエストの遷移状態を取得
-                    Dim targetid As Object = tgtrow.Cells(0).Value
+                    Dim targetid As Object = tgtrow(0)
                     wQuestid = MotherList.GetIDnamebyQuestname(targetid)
 
                     Dim typevalue As String
@@ -527,15 +528,15 @@ Public Class Questlimit
                             ' done yesterday gives 1 ≥ 1 and is cleared, while one done today
                             ' gives 0 and stays 待.
                             If (Today.Date - tgttime.Date).TotalDays >= targetinterval Then
-                                tgtrow.Cells(3).Value = ""
+                                tgtrow(3) = ""
                             Else
-                                tgtrow.Cells(3).Value = "待"
+                                tgtrow(3) = "待"
                             End If
                         Case 1
                             'Check 次の火曜日
                             Dim passtime As Double = (CDate(culcNextTuesday(tgttime.Date)) - Date.Today.Date).TotalDays
 
-                            Dim tgtItem As Object = tgtrow.Cells(2).Value
+                            Dim tgtItem As Object = tgtrow(2)
                             Dim SplitedData As Object
 
                             If tgtItem <> "" Then
@@ -546,27 +547,27 @@ Public Class Questlimit
                                 ' passes, the progress text is cleared in both cases.
                                 If SplitedData(0) = SplitedData(1) Then
                                     If passtime < 0 Then
-                                        tgtrow.Cells(2).Value = ""
-                                        tgtrow.Cells(3).Value = ""
+                                        tgtrow(2) = ""
+                                        tgtrow(3) = ""
                                     Else
-                                        tgtrow.Cells(3).Value = "待"
+                                        tgtrow(3) = "待"
                                     End If
                                 Else
                                     If passtime < 0 Then
-                                        tgtrow.Cells(2).Value = ""
-                                        tgtrow.Cells(3).Value = ""
+                                        tgtrow(2) = ""
+                                        tgtrow(3) = ""
                                     Else
-                                        tgtrow.Cells(3).Value = ""
+                                        tgtrow(3) = ""
                                     End If
                                 End If
                             Else
                                 ' With no progress text (interval 1), a single run is enough to
                                 ' wait until the reset.
                                 If passtime < 0 Then
-                                    tgtrow.Cells(2).Value = ""
-                                    tgtrow.Cells(3).Value = ""
+                                    tgtrow(2) = ""
+                                    tgtrow(3) = ""
                                 Else
-                                    tgtrow.Cells(3).Value = "待"
+                                    tgtrow(3) = "待"
                                 End If
                             End If
                     End Select

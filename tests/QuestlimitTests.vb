@@ -72,17 +72,70 @@ Public Class QuestlimitTests
     End Sub
 
     <Fact>
-    Public Sub EachShiftOptionIsReadBackFromItsOwnKey()
+    Public Sub ADungeonNoticeAsTheLastLineIsNotJoined()
         Ui.Run(
             Sub(dir)
                 Dim q = Open(dir)
-                q.CB_ShiftDayly.Checked = True
-                Ui.Press(CAnalyze.My.MyProject.Forms.Form1.M_End)
-                Dim f = Ui.Restart()
-                f.CB_Quest.Checked = True
-                q = Ui.Win(Of Questlimit)()
-                Assert.True(q.CB_ShiftDayly.Checked)
-                Assert.False(q.CB_shiftWeekly.Checked)
+                q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)", "メモリアルダンジョン[エンドレスタワー] が消滅しました"))
+                Assert.Contains("MD1表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AnEntryPastAFullWeeklyCountKeepsTheCountAndEntryAnnouncedTwiceCountsOnce()
+        Ui.Run(
+            Sub(dir)
+                Dim q = Open(dir, "Q4表示," & Day(0) & ",3/3,," & vbCrLf & "Q5表示," & Day(0) & ",1/3,," & vbCrLf)
+                q.CB_QCharaList.SelectedItem = "Alice"
+                q.execUpdate(Ui.Chat("Q4 クエストが削除されました。", "仲間パーティーのAliceパーティー員がQ5に入場します", "メモリアルダンジョン[Q5] に入場しました : 仲間(Alice)"))
+                Assert.Equal({"Q4表示:3/3:待", "Q5表示:2/3:"}, States(q))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EveryRowGetsItsMarkWhileTheSortedListMoves()
+        Ui.Run(
+            Sub(dir)
+                Dim q = Open(dir, String.Join(vbCrLf, "MD0表示," & Day(-5) & ",,,", "MD1表示," & Day(-5) & ",,,", "MD2表示," & Day(-5) & ",,,") & vbCrLf)
+                q.CB_QCharaList.SelectedItem = "Alice"
+                Assert.Equal({"MD0表示::", "MD1表示::", "MD2表示::"}, States(q))
+                q.execUpdate(Ui.Chat("MD0 クエストが削除されました。", "MD1 クエストが削除されました。", "MD2 クエストが削除されました。"))
+                Assert.Equal({"MD0表示::待", "MD1表示::待", "MD2表示::待"}, States(q))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ACharacterAddedByNameOrFromTheChatReachesTheOpenWindow()
+        Ui.Run(
+            Sub(dir)
+                Dim q = Open(dir)
+                Dim f = CAnalyze.My.MyProject.Forms.Form1
+                f.TB_NewChar.Text = "Bob"
+                Ui.Press(f.BTN_SetChar)
+                Ui.Chat("Carol : CA")
+                Ui.Press(f.BTN_CAuto)
+                For Each c In {"Bob", "Carol"}
+                    q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(" & c & ")"))
+                    Assert.Equal(c, q.CB_QCharaList.SelectedItem)
+                    Assert.Contains("MD1表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/" & c & ".dat"))
+                Next
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachShiftOptionIsReadBackFromItsOwnKeyAfterASessionThatNeverOpensTheWindow()
+        Ui.Run(
+            Sub(dir)
+                Dim q = Open(dir)
+                For Each daily In {True, False}
+                    q.CB_ShiftDayly.Checked = daily
+                    q.CB_shiftWeekly.Checked = Not daily
+                    Ui.Press(CAnalyze.My.MyProject.Forms.Form1.M_End)
+                    Ui.Press(Ui.Restart().M_End)
+                    Ui.Restart().CB_Quest.Checked = True
+                    q = Ui.Win(Of Questlimit)()
+                    Assert.Equal({daily, Not daily}, {q.CB_ShiftDayly.Checked, q.CB_shiftWeekly.Checked})
+                Next
             End Sub)
     End Sub
 
