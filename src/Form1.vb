@@ -937,6 +937,7 @@ Public Class Form1
     End Sub
 
     Public Sub MapMan_Close()
+        Me.CB_Map.Checked = False
         wMapManager = Nothing
     End Sub
 

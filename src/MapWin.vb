@@ -342,7 +342,7 @@ Public Class MapWin
 
             If t <> "" Then
                 cObjList.SetRow(t, tx, ty, ts, tsize, msg)
-                saveMapdata(mapn)
+                saveMapdata(Mapname)
             End If
 
             UpdateMap()
@@ -359,6 +359,7 @@ Public Class MapWin
         Dim sb As String
 
         fname = Directory.GetCurrentDirectory & "\mapinfo\_" + name + ".dat"
+        cObjList.clean()
         If Not File.Exists(fname) Then
             Form1.Logging("Not found[" + (fname) + "].")
             Exit Sub
@@ -367,7 +368,6 @@ Public Class MapWin
         sr = New StreamReader(fname, System.Text.Encoding.GetEncoding("shift_jis"))
         Mapname = name
         sb = ""
-        cObjList.clean()
         While sr.Peek() <> -1
             sb = sr.ReadLine()
             If sb <> "" Then

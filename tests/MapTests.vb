@@ -51,6 +51,44 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub ObjectsGoToTheCurrentMapInALaterReadAndANewMapStartsEmpty()
+        Ui.Run(
+            Sub(dir)
+                Dim m = Open(dir)
+                Feed("Alice(map01) : 120, 85")
+                Feed("Alice : 30, 40")
+                Assert.Contains("Alice,30,40,4,5,一時登録", Ui.ReadSjis(dir & "mapinfo/_map01.dat"))
+                Feed("Alice(map02) : 50, 60")
+                Assert.Empty(Objects(m))
+                Feed("Alice : 1, 2")
+                Assert.DoesNotContain("shop", Ui.ReadSjis(dir & "mapinfo/_map02.dat"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheManagerTurnsTheMapOffAndCheckingItAgainOpensANewOne()
+        Ui.Run(
+            Sub(dir)
+                Dim m = Open(dir)
+                Dim f = CAnalyze.My.MyProject.Forms.Form1
+                Dim chat = dir & "Chat/Chat.txt"
+                Directory.CreateDirectory(dir & "Chat")
+                f.MeOpt.SetRow("T_PATH", chat)
+                f.CB_CALFO.Checked = True
+                m.Close()
+                Assert.False(f.CB_Map.Checked Or f.M_Map.Checked)
+                Ui.WriteSjis(chat, "Alice(map01) : 120, 85" & vbCrLf)
+                Ui.WaitFor(Function() Not File.Exists(chat))
+                Dim read As Date = Date.Now.AddMilliseconds(500)
+                Ui.WaitFor(Function() Date.Now > read)
+                f.CB_Map.Checked = True
+                Assert.NotSame(m, Ui.Win(Of MapMan)())
+                Feed("Alice(map01) : 120, 85")
+                Assert.Equal("map01", Ui.Win(Of MapMan)().TB_MName.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AHalloweenLineAfterAMapLineIsLoggedAndMarkedOnTheHalloweenTab()
         Ui.Run(
             Sub(dir)
