@@ -33,18 +33,14 @@ Public Class DorlelinCalc
                     If ostack.Count = 0 Then
                         ostack.Push(c)
                     Else
-                        ' Pops only when the new operator ranks lower, e.g. "+" (5) after "*" (7).
-                        ' With equal ranks it just pushes.
-                        If isNeedReplaceOp(ostack.Peek, c) Then
-                            'Cの方が優先度が高い場合
-                            '前の演算子をpopMoto
+                        ' Pops while the operator on top ranks the same or higher, e.g. "*" (7) or
+                        ' "-" (5) before "+" (5), so that equal ranks work from left to right.
+                        While ostack.Count > 0 AndAlso isNeedReplaceOp(ostack.Peek, c)
+                            '前の演算子をpop
                             pque.Enqueue(ostack.Pop())
-                            'Cをpush
-                            ostack.Push(c)
-                        Else
-                            'Cをpush
-                            ostack.Push(c)
-                        End If
+                        End While
+                        'Cをpush
+                        ostack.Push(c)
                     End If
                 ' A fresh instance evaluates the parenthesised text, and its result becomes the
                 ' pending number k. For "(2+3)*4" at i=0, the slice is "2+3", so i becomes 4 and
@@ -131,7 +127,7 @@ Public Class DorlelinCalc
             oLevel = getOpLevel(old)
             nLevel = getOpLevel(nw)
 
-            result = (nLevel < oLevel)
+            result = (nLevel <= oLevel)
         End If
 
         Return result

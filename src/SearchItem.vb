@@ -136,7 +136,7 @@ Public Class SearchItem
         Next
 
         If tmp <> "" Then
-            tmp = "[" & tmp.Substring(0, tmp.Length - 1) & "] : 計算 (.*)"
+            tmp = "^(?:" & tmp.Substring(0, tmp.Length - 1) & ") : 計算 (.*)"
             rCalk = New Regex(tmp, RegexOptions.Singleline)
         Else
             ' This fallback keeps rCalk set, so setData can call Match even when no character
@@ -516,10 +516,10 @@ Public Class SearchItem
             For Each cp As CharacterInfo In Form1.LB_Charname.Items
                 If cp.CharacterName <> Nothing Then
                     ' Matches a named character saying the same character four times in a row.
-                    tmp = tmp & "|^" & cp.CharacterName & " : (.)\1\1\1"
+                    tmp = tmp & "|^" & cp.CharacterName & " : (?<c>.)\k<c>\k<c>\k<c>"
                 End If
             Next
-            If tmp <> "" Then tmp = tmp.Substring(1)
+            If tmp <> "" Then tmp = tmp.Substring(1) Else tmp = "yamadahanako"
         ElseIf Form1.TB_cutText.Text <> "" Then
             tmp = Form1.TB_cutText.Text
             ' Only the brackets are escaped, so item names with slot counts such as "[1]" match

@@ -94,12 +94,30 @@ Public Class SearchItemTests
     End Sub
 
     <Fact>
-    Public Sub ACalculationLineShowsItsResult()
+    Public Sub TheFourCharacterCutWorksForEachCharacterAndCutsNothingWithNoneRegistered()
         Ui.Run(
             Sub(dir)
                 Dim s = Open(dir)
-                s.setData(Ui.Chat("Alice : 計算 2+3*4"))
-                Assert.Equal({"2+3*4|14||||"}, Rows(s))
+                Dim f = CAnalyze.My.MyProject.Forms.Form1
+                f.LB_Charname.Items.Add(New CharacterInfo("Bob"))
+                s.CB_cut.Checked = True
+                f.RB_4char.Checked = True
+                Dim lines = {"ゼロピー 1 個獲得", "Bob : ーーーー", "赤ポーション 2 個獲得"}
+                s.setData(Ui.Chat(lines))
+                Assert.Equal(1, Rows(s).Length)
+                f.LB_Charname.Items.Clear()
+                s.setData(Ui.Chat(lines))
+                Assert.Equal(2, Rows(s).Length)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalculationLinesOfRegisteredCharactersShowTheirResult()
+        Ui.Run(
+            Sub(dir)
+                Dim s = Open(dir)
+                s.setData(Ui.Chat("Alice : 計算 2+3*4", "Alice : 計算 5000-1200-300", "Alice : 計算 1-2*3+4", "Grace : 計算 1+2"))
+                Assert.Equal({"2+3*4|14||||", "5000-1200-300|3500||||", "1-2*3+4|-1||||"}, Rows(s))
             End Sub)
     End Sub
 
