@@ -199,6 +199,8 @@ Public Class ItemMan
                 Form1.RoItems.SetRow(itm.Groups(1).ToString(), itm.Groups(1).ToString(), "", "", "")
             End If
         Next
+        ' maxID bounds the weight scan that getItemAuto runs, up to the highest ID this page added.
+        maxID = Form1.RoItems.searchMaxID()
         TB_TID.Text = "501"
         If Not CheckBox1.Checked Then
             CheckBox1.Checked = True
@@ -207,15 +209,12 @@ Public Class ItemMan
     End Sub
 
     ''' <summary>
-    ''' ac is advanced before any fetch, so the current ac is never fetched, and IDs where
-    ''' isNeedGetWeight is false are passed over. Past maxID it saves, unchecks CheckBox1 (which
-    ''' stops Timer1) and ends.
+    ''' The current ac is fetched when isNeedGetWeight picks it (GetItemData then moves ac on);
+    ''' otherwise ac advances past the IDs it passes over. Past maxID it saves, unchecks CheckBox1
+    ''' (which stops Timer1) and ends.
     ''' </summary>
     Public Sub getItemAuto()
-        If ac > maxID Then
-            Exit Sub
-        End If
-        Do
+        Do While Not Form1.RoItems.isNeedGetWeight(ac.ToString())
             ac += 1
             If ac > maxID Then
                 Form1.SaveItem()
@@ -223,7 +222,7 @@ Public Class ItemMan
                 MsgBox("End.")
                 Exit Sub
             End If
-        Loop While Not Form1.RoItems.isNeedGetWeight(ac.ToString())
+        Loop
 
 
         TB_URL.Text = "https://rotool.gungho.jp/monster/item.php?item=" & ac.ToString()
@@ -278,8 +277,6 @@ Public Class ItemMan
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        ' maxID bounds the weight scan that getItemAuto runs after this page is parsed.
-        maxID = Form1.RoItems.searchMaxID()
         cmode = "searchitemid"
         GetHtml()
     End Sub

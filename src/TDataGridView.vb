@@ -18,8 +18,9 @@ Public Class TDataGridView
 
         'Delete
         If e.KeyCode = Keys.Delete Then
-            ' Delete clears only the current cell, not every selected cell.
-            Me.Item(colIdx, rowIdx).Value = ""
+            ' Delete clears only the current cell, not every selected cell, and leaves a read-only
+            ' cell alone.
+            If Me.Item(colIdx, rowIdx).ReadOnly = False Then Me.Item(colIdx, rowIdx).Value = ""
             e.SuppressKeyPress = True
         End If
 
@@ -48,6 +49,8 @@ Public Class TDataGridView
         MyBase.OnKeyDown(e)
     End Sub
     Private Sub CopyLine()
+        ' Without the row header's field, a copied row has one field a column, as PasteLine takes it.
+        ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
         Clipboard.SetText(GetClipboardContent.GetText(TextDataFormat.CommaSeparatedValue))
     End Sub
     Private Sub PasteLine()

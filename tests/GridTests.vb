@@ -30,22 +30,36 @@ Public Class GridTests
     End Sub
 
     <Fact>
-    Public Sub WholeRowsCopyAndPasteAsCsvOfTheGridsFieldCount()
+    Public Sub ACopiedRowPastesIntoAnotherRowAndOtherCsvMustHaveTheGridsFieldCount()
         Ui.Run(
             Sub(dir)
                 Dim g = MvpGrid()
+                g.Rows(0).Cells(2).Value = "メモ"
                 g.ClearSelection()
                 g.Rows(0).Selected = True
                 Ui.Key(g, Keys.Control Or Keys.C)
-                Assert.Contains("prt_maze03,バフォメット,", Clipboard.GetText())
-                Clipboard.SetText("gef_dun02,ドッペルゲンガー,メモ")
                 g.ClearSelection()
                 g.Rows(1).Selected = True
-                Ui.Key(g, Keys.Control Or Keys.V)
-                Assert.Equal({"moc_pryd06", "ドッペルゲンガー", "メモ"}, {g.Rows(1).Cells(0).Value, g.Rows(1).Cells(1).Value, g.Rows(1).Cells(2).Value})
+                Assert.Empty(Ui.Dialogs(Sub() Ui.Key(g, Keys.Control Or Keys.V)))
+                Assert.Equal({"moc_pryd06", "バフォメット", "メモ"}, {g.Rows(1).Cells(0).Value, g.Rows(1).Cells(1).Value, g.Rows(1).Cells(2).Value})
                 Clipboard.SetText("a,b")
                 Assert.Equal({"Not match CSVcount(2)."}, Ui.Dialogs(Sub() Ui.Key(g, Keys.Control Or Keys.V)))
-                Assert.Equal("ドッペルゲンガー", g.Rows(1).Cells(1).Value)
+                Assert.Equal("バフォメット", g.Rows(1).Cells(1).Value)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteLeavesTheReadOnlyMapGridAlone()
+        Ui.Run(
+            Sub(dir)
+                Dim f = Ui.StartMain()
+                f.LB_Charname.Items.Add(New CharacterInfo("Alice"))
+                f.CB_Map.Checked = True
+                f.wMap.setData(Ui.Chat("Alice(map01) : 1, 2", "Bob : hi", "Alice : 10, 20"))
+                Dim g = Ui.Win(Of MapMan)().DGV
+                g.CurrentCell = g.Rows(0).Cells(1)
+                Ui.Key(g, Keys.Delete)
+                Assert.Equal("10", Convert.ToString(g.Rows(0).Cells(1).Value))
             End Sub)
     End Sub
 End Class

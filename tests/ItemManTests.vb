@@ -68,26 +68,35 @@ Public Class ItemManTests
     End Sub
 
     <Fact>
-    Public Sub AnItemListPageAddsOnlyTheUnknownIdsThenTheWeightScanRunsToItsEnd()
+    Public Sub AnItemListPageAddsOnlyTheUnknownIdsThenTheWeightScanAsksForEachOfThem()
         Ui.Run(
             Sub(dir)
                 Directory.CreateDirectory(dir & "server")
                 File.WriteAllText(dir & "server/list.html",
                     "<a href=""https://rotool.gungho.jp/item/501"">赤ポーション</a>" &
-                    "<a href=""https://rotool.gungho.jp/item/5001"">新品</a>" &
-                    "<a href=""https://rotool.gungho.jp/monster/item.php?item=5002"">別品</a>")
+                    "<a href=""https://rotool.gungho.jp/item/2302"">新品</a><a href=""https://rotool.gungho.jp/item/2303"">新品</a>" &
+                    "<a href=""https://rotool.gungho.jp/monster/item.php?item=25001"">別品</a><a href=""https://rotool.gungho.jp/monster/item.php?item=25002"">別品</a>")
                 Ui.Serve(dir & "server",
                     Sub(url)
-                        Dim im = Open()
-                        im.TB_URL.Text = url & "list.html"
-                        Dim shown = Ui.Dialogs(
-                            Sub()
-                                Ui.Press(im.Button2)
-                                Ui.WaitFor(Function() Items().GetName("5001") <> "" AndAlso Not im.CheckBox1.Checked)
-                            End Sub)
-                        Assert.Equal({"End."}, shown)
-                        Assert.Equal({"赤ポーション", "5001", "5002"}, {Items().GetName("501"), Items().GetName("5001"), Items().GetName("5002")})
-                        Assert.Contains("5001,5001,", Ui.ReadSjis(dir & "itemlist.dat"))
+                        ' The scan asks the site over https: through the stand-in, which answers 404 (Not Found).
+                        Environment.SetEnvironmentVariable("https_proxy", Environment.GetEnvironmentVariable("http_proxy"))
+                        Try
+                            Dim im = Open()
+                            Dim asked As New List(Of String)
+                            AddHandler im.TB_URL.TextChanged, Sub() If im.TB_URL.Text.StartsWith("https://rotool.gungho.jp/item/") Then asked.Add(im.TB_URL.Text.Split("/"c).Last())
+                            im.TB_URL.Text = url & "list.html"
+                            Dim shown = Ui.Dialogs(
+                                Sub()
+                                    Ui.Press(im.Button2)
+                                    Ui.WaitFor(Function() Items().GetName("2302") <> "" AndAlso Not im.CheckBox1.Checked, 40)
+                                End Sub)
+                            Assert.Equal({"End."}, shown)
+                            Assert.Equal({"2302", "2303", "25001", "25002"}, asked)
+                            Assert.Equal({"赤ポーション", "2303", "25001"}, {Items().GetName("501"), Items().GetName("2303"), Items().GetName("25001")})
+                            Assert.Contains("25002,25002,", Ui.ReadSjis(dir & "itemlist.dat"))
+                        Finally
+                            Environment.SetEnvironmentVariable("https_proxy", Nothing)
+                        End Try
                     End Sub)
             End Sub)
     End Sub
