@@ -30,18 +30,14 @@ Public Class DorlelinCalc
                         k = ""
                     End If
 
-                    If ostack.Count = 0 Then
-                        ostack.Push(c)
-                    Else
-                        ' Pops while the operator on top ranks the same or higher, e.g. "*" (7) or
-                        ' "-" (5) before "+" (5), so that equal ranks work from left to right.
-                        While ostack.Count > 0 AndAlso isNeedReplaceOp(ostack.Peek, c)
-                            '前の演算子をpop
-                            pque.Enqueue(ostack.Pop())
-                        End While
-                        'Cをpush
-                        ostack.Push(c)
-                    End If
+                    ' Pops while the operator on top ranks the same or higher, e.g. "*" (7) or "-"
+                    ' (5) before "+" (5), so that equal ranks work from left to right.
+                    While ostack.Count > 0 AndAlso isNeedReplaceOp(ostack.Peek, c)
+                        '前の演算子をpop
+                        pque.Enqueue(ostack.Pop())
+                    End While
+                    'Cをpush
+                    ostack.Push(c)
                 ' A fresh instance evaluates the parenthesised text, and its result becomes the
                 ' pending number k. For "(2+3)*4" at i=0, the slice is "2+3", so i becomes 4 and
                 ' then 5, which is the "*".
