@@ -20,7 +20,6 @@ Public Class KillCount
     Dim QList As Hashtable
     Private lastUpdate As DateTime
     Dim MVPlist As cOpt
-    Public cTargetList As List(Of String)
     Dim ctargetselected As Integer
     ''' <summary>
     ''' Keys are "quest+monster". Values are lines in rItem's format.
@@ -69,7 +68,6 @@ Public Class KillCount
         LB_Count.Columns.Add("現在", 40, HorizontalAlignment.Left)
 
         QList = New Hashtable()
-        cTargetList = New List(Of String)
         Form1.LoadCtarget()
         LB_Count.Sort()
 
