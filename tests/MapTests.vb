@@ -79,8 +79,7 @@ Public Class MapTests
                 Assert.False(f.CB_Map.Checked Or f.M_Map.Checked)
                 Ui.WriteSjis(chat, "Alice(map01) : 120, 85" & vbCrLf)
                 Ui.WaitFor(Function() Not File.Exists(chat))
-                Dim read As Date = Date.Now.AddMilliseconds(500)
-                Ui.WaitFor(Function() Date.Now > read)
+                Ui.Pump(500)
                 f.CB_Map.Checked = True
                 Assert.NotSame(m, Ui.Win(Of MapMan)())
                 Feed("Alice(map01) : 120, 85")

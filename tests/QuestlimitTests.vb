@@ -48,10 +48,7 @@ Public Class QuestlimitTests
                 Dim saved = Ui.ReadSjis(dir & "charaquest/Alice.dat").Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
                 Assert.Equal({"MD1表示," & Day(0) & ",,,", "MD2表示," & Day(0) & ",,,", "MD3表示," & Day(0) & ",,,", "Q4表示," & Day(0) & ",1/3,,"}, saved.OrderBy(Function(x) x))
                 ' A later read, once the list has been shown (the grid may hold a blank row by then).
-                For i = 1 To 10
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(20)
-                Next
+                Ui.Pump(200)
                 q.execUpdate(Ui.Chat("Q4 クエストが削除されました。"))
                 Assert.Contains("Q4表示," & Day(0) & ",2/3,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
             End Sub)

@@ -122,6 +122,14 @@ Public Module Ui
     End Sub
 
     ''' <summary>
+    ''' Pumps the message loop for this long, as the program runs between two reads.
+    ''' </summary>
+    Public Sub Pump(milliseconds As Integer)
+        Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
+        WaitFor(Function() Date.Now > until)
+    End Sub
+
+    ''' <summary>
     ''' Clicks a button, check box or menu item as the user does (its OnClick), on any tab.
     ''' </summary>
     Public Sub Press(target As Object)
