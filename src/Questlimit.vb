@@ -281,8 +281,10 @@ Public Class Questlimit
             End If
 
             ' This runs after the character switch, so the queued names go into the list loaded
-            ' for that character. It runs before refreshQuestlist so the new dates are counted,
-            ' and before saving so they are written.
+            ' for that character, once refreshQuestlist has cleared the progress of runs before
+            ' the last reset. It runs before the second refreshQuestlist so the new dates are
+            ' counted, and before saving so they are written.
+            refreshQuestlist()
             updateQuestItem()
 
             refreshQuestlist()

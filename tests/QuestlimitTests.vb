@@ -69,6 +69,17 @@ Public Class QuestlimitTests
     End Sub
 
     <Fact>
+    Public Sub TheFirstWeeklyRunAfterTheResetCountsFromOneWhenTheChatSwitchesTheWindowToTheCharacter()
+        Ui.Run(
+            Sub(dir)
+                Dim q = Open(dir, "Q4表示," & Day(-8) & ",2/3,," & vbCrLf)
+                q.execUpdate(Ui.Chat("メモリアルダンジョン[Q4] に入場しました : 仲間(Alice)"))
+                Assert.Equal({"Q4表示:1/3:"}, States(q))
+                Assert.Equal("Q4表示," & Day(0) & ",1/3,," & vbCrLf, Ui.ReadSjis(dir & "charaquest/Alice.dat"))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ADungeonNoticeAsTheLastLineIsNotJoined()
         Ui.Run(
             Sub(dir)
