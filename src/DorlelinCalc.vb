@@ -28,6 +28,9 @@ Public Class DorlelinCalc
                     If k <> "" Then
                         pque.Enqueue(k)
                         k = ""
+                    ElseIf pque.Count = 0 Then
+                        ' A leading sign works on 0, so "-5" is 0-5.
+                        pque.Enqueue("0")
                     End If
 
                     ' Pops while the operator on top ranks the same or higher, e.g. "*" (7) or "-"
@@ -50,7 +53,8 @@ Public Class DorlelinCalc
             i += 1
         End While
 
-        ' The last number is queued even if it is empty.
+        ' An empty last number, as in "" or "5-", counts as 0.
+        If k = "" Then k = "0"
         pque.Enqueue(k)
 
         While ostack.Count > 0
@@ -62,7 +66,7 @@ Public Class DorlelinCalc
 
     ''' <summary>
     ''' Every operand and result must be a whole number from -32768 to 32767, since each step goes
-    ''' through Short.Parse.
+    ''' through Short.Parse; "/" drops the remainder, so 7/2 is 3.
     ''' </summary>
     Private Function CalcPoland() As Short
         Dim x As String = ""
@@ -93,7 +97,7 @@ Public Class DorlelinCalc
                     Case "*"
                         x = (Short.Parse(x) * Short.Parse(o)).ToString
                     Case "/"
-                        x = (Short.Parse(x) / Short.Parse(o)).ToString
+                        x = (Short.Parse(x) \ Short.Parse(o)).ToString
                 End Select
 
                 ' A saved operand is the left one: it comes back as x, and the result waits in o

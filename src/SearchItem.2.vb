@@ -17,7 +17,7 @@ Public Class SearchItem
     ''' Matches everything up to and including the first "の". CheckUserItem uses it to peel off one
     ''' prefix per pass.
     ''' </summary>
-    Dim rUname As New Regex("^.+?の", RegexOptions.IgnoreCase)
+    Dim rUname As New Regex("^.*?の", RegexOptions.IgnoreCase)
     Dim rRmv2 As Regex
     Dim rCut As Regex
     Dim rCalk As Regex
@@ -139,7 +139,7 @@ Public Class SearchItem
         ' With no character names, a fixed pattern still gives rCalk a value, so setData can
         ' always call Match.
         If str <> "" Then
-            str = "[" + str.Substring(0, str.Length - 1) + "] : 計算 (.*)"
+            str = "^(?:" + str.Substring(0, str.Length - 1) + ") : 計算 (.*)"
             rCalk = New Regex(str, RegexOptions.Singleline)
         Else
             rCalk = New Regex("不可能一致 : 計算 (.*)", RegexOptions.Singleline)
@@ -153,7 +153,7 @@ Public Class SearchItem
         ' its presence guards the column indexes.
         If DG.DataSource IsNot Nothing Then
             w = DG.Width - 40 - 120 * 4
-            DG.Columns(0).Width = w
+            DG.Columns(0).Width = Math.Max(DG.Columns(0).MinimumWidth, w)
             DG.Columns(1).Width = 120
             DG.Columns(2).Width = 60
             DG.Columns(3).Width = 60
@@ -453,7 +453,7 @@ Public Class SearchItem
 
         If Form1.CB_cut_save.Checked Then
             If pattern <> "" Then pattern = pattern + "|"
-            pattern = pattern + Form1.LChat.Text.Replace("\", "\\")
+            pattern = pattern + Regex.Escape(Form1.LChat.Text)
         End If
 
         Return New Regex(pattern, RegexOptions.IgnoreCase)

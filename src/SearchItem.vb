@@ -8,13 +8,16 @@ Imports System.Text.RegularExpressions
 Public Class SearchItem
 
     Dim rItem As Regex = New Regex("^(.*?) ([0-9]*) 個獲得", RegexOptions.IgnoreCase)
-    Dim rItem2 As Regex = New Regex("^(.*?)アイテムが装備できました。", RegexOptions.IgnoreCase)
+    ''' <summary>
+    ''' The equip name is group 3, so setData takes it with a count of 1.
+    ''' </summary>
+    Dim rItem2 As Regex = New Regex("^(?<3>.*?)アイテムが装備できました。", RegexOptions.IgnoreCase)
     ''' <summary>
     ''' Removes bracketed tags, a leading "+N" refine mark and the multiplier words, each with its
     ''' trailing space.
     ''' </summary>
     Dim rRmv1 As Regex = New Regex("<.*?> |＜.*?＞ |^\+[0-9] |ダブル |トリプル |クワドロプル ", RegexOptions.Singleline)
-    Dim rUname As Regex = New Regex("^.+?の", RegexOptions.IgnoreCase)
+    Dim rUname As Regex = New Regex("^.*?の", RegexOptions.IgnoreCase)
     Dim rRmv2 As Regex
     Dim rCut As Regex
     Dim rCalk As Regex
@@ -148,8 +151,8 @@ Public Class SearchItem
     Private Sub DG_resize(sender As Object, e As EventArgs) Handles DG.Resize
         If DG.DataSource IsNot Nothing Then
             ' The seven fixed columns take 120 + 6 × 60 = 480 pixels, plus 40 more. The chat
-            ' column gets the rest, for example 583 − 520 = 63.
-            DG.Columns(0).Width = DG.Width - 40 - 480
+            ' column gets the rest, for example 583 − 520 = 63, and no less than its minimum.
+            DG.Columns(0).Width = Math.Max(DG.Columns(0).MinimumWidth, DG.Width - 40 - 480)
             DG.Columns(1).Width = 120
             DG.Columns(2).Width = 60
             DG.Columns(3).Width = 60
@@ -193,6 +196,7 @@ Public Class SearchItem
                     Dim itmid As String = Form1.RoItems.GetIdbyName(itmname)
                     If itmid <> "" Then
                         Dim url As String = "http://itemdb.example/" & itmid & ".html"
+                        System.Diagnostics.Process.Start(url)
                     End If
                 ElseIf DG.Columns(e.ColumnIndex).Name = "cost" Then
                     ' Index 0 gives no server to pass, so no page is opened.
@@ -254,6 +258,7 @@ Public Class SearchItem
                     If tmp = "" Then Exit Sub
 
                     Dim url As String = "http://itemdb.example/" & tmp & ".html"
+                    System.Diagnostics.Process.Start(url)
                 ElseIf sender.name = "MI_Unitrix" Then ' Unitrix
                     If Form1.CB_Server.SelectedIndex = 0 Then Exit Sub
                     tmp = DG.Rows(k).Cells(1).Value.ToString
@@ -533,9 +538,9 @@ Public Class SearchItem
 
         If Form1.CB_cut_save.Checked Then
             If tmp <> "" Then tmp = tmp & "|"
-            ' The saved chat text is added as one more alternative. Backslashes are doubled so
-            ' they match themselves.
-            tmp = tmp & Form1.LChat.Text.Replace("\", "\\")
+            ' The saved chat text is added as one more alternative, escaped so that it matches
+            ' itself.
+            tmp = tmp & Regex.Escape(Form1.LChat.Text)
         End If
         Return New Regex(tmp, RegexOptions.IgnoreCase)
     End Function

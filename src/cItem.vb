@@ -109,11 +109,11 @@ Public Class cItem
             End If
             If cost <> "" Then
                 row("sale") = Math.Floor(CDbl(cost) / 2)
-                row("OC10") = Math.Floor(CDbl(cost) / 2 * 1.24)
+                row("OC10") = Math.Floor(Math.Floor(CDbl(cost) / 2) * 1.24)
             End If
-            ' text is replaced only when weight is non-empty, so an update with an empty weight
+            ' text is replaced when weight or text is non-empty, so an update with both empty
             ' keeps both the old weight and the old text.
-            If weight <> "" Then
+            If weight <> "" Or text <> "" Then
                 row("text") = text
             End If
             ' The id column stays read-only after any update, whatever its state before.
@@ -130,9 +130,8 @@ Public Class cItem
         row("text") = text
         If cost <> "" Then
             row("sale") = Math.Floor(CDbl(cost) / 2)
-            ' Here the half is floored before applying the 1.24 factor. With cost 7, sale is 3 and
-            ' OC10 is Floor(3 * 1.24) = 3. The update branch above gives Floor(3.5 * 1.24) = 4 for
-            ' the same cost.
+            ' The half is floored before applying the 1.24 factor, as in the update branch above.
+            ' With cost 7, sale is 3 and OC10 is Floor(3 * 1.24) = 3.
             row("OC10") = Math.Floor(Math.Floor(CDbl(cost) / 2) * 1.24)
         End If
         MyBase.Rows.Add(row)
@@ -428,8 +427,7 @@ Public Class cItem
 
     ''' <summary>
     ''' The other fields are read back through getters that return "" for an unknown key, so an
-    ''' unknown key creates a row with only this field set. SetRow ignores text when weight is
-    ''' empty, so setTexttoId has no effect on such a row.
+    ''' unknown key creates a row with only this field set.
     ''' </summary>
     Public Sub setCosttoId(key As String, value As String)
         SetRow(key, GetName(key), value, GetWeight(key), GetText(key))

@@ -42,12 +42,12 @@ Public Class SearchItemTests
         Ui.Run(
             Sub(dir)
                 Dim s = Open(dir)
-                Dim lines = {"シャープ 橙ポーション 1 個獲得", "Aliceの黄ポーション 2 個獲得", "コットンシャツ [1]アイテムが装備できました。"}
+                Dim lines = {"シャープ 橙ポーション 1 個獲得", "Aliceの黄ポーション 2 個獲得", "コットンシャツ [1]アイテムが装備できました。", "Aliceのの実 1 個獲得"}
                 s.setData(Ui.Chat(lines))
-                Assert.Equal({"橙ポーション|124|10|12.4|1|124", "黄ポーション|341|13|26.2|2|682"}, Rows(s))
+                Assert.Equal({"橙ポーション|124|10|12.4|1|124", "黄ポーション|341|13|26.2|2|682", "Aliceのの実||||1|"}, Rows(s))
                 s.CB_equip.Checked = True
                 s.setData(Ui.Chat(lines))
-                Assert.Equal("コットンシャツ [1]|6|10|.6||", Rows(s)(2))
+                Assert.Equal("コットンシャツ [1]|6|10|.6|1|6", Rows(s)(2))
             End Sub)
     End Sub
 
@@ -76,6 +76,10 @@ Public Class SearchItemTests
                 f.CB_cut_save.Checked = True
                 s.setData(Ui.Chat(lines))
                 Assert.Equal({"ゼロピー3"}, names())
+                f.LChat.Text = "C:\Program Files (x86)\Game\Chat.txt"
+                lines(6) = f.LChat.Text & " に保存しました。"
+                s.setData(Ui.Chat(lines))
+                Assert.Equal({"ゼロピー3"}, names())
             End Sub)
     End Sub
 
@@ -90,6 +94,8 @@ Public Class SearchItemTests
                 Assert.Equal(s.DG.RowTemplate.Height, s.DG.Rows(0).Height)
                 s.CB_Close.Checked = False
                 Assert.Equal(s.DG.RowTemplate.Height, s.DG.Rows(1).Height)
+                s.Width = 300
+                Assert.Equal(s.DG.Columns(0).MinimumWidth, s.DG.Columns(0).Width)
             End Sub)
     End Sub
 
@@ -116,8 +122,8 @@ Public Class SearchItemTests
         Ui.Run(
             Sub(dir)
                 Dim s = Open(dir)
-                s.setData(Ui.Chat("Alice : 計算 2+3*4", "Alice : 計算 5000-1200-300", "Alice : 計算 1-2*3+4", "Grace : 計算 1+2"))
-                Assert.Equal({"2+3*4|14||||", "5000-1200-300|3500||||", "1-2*3+4|-1||||"}, Rows(s))
+                s.setData(Ui.Chat("Alice : 計算 2+3*4", "Alice : 計算 5000-1200-300", "Alice : 計算 1-2*3+4", "Grace : 計算 1+2", "Alice : 計算 7/2", "Alice : 計算 -5"))
+                Assert.Equal({"2+3*4|14||||", "5000-1200-300|3500||||", "1-2*3+4|-1||||", "7/2|3||||", "-5|-5||||"}, Rows(s))
             End Sub)
     End Sub
 

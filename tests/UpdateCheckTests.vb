@@ -28,7 +28,7 @@ Public Class UpdateCheckTests
                 Publish(dir,
                     "appver.txt", "#appver=1001",
                     "ver_item.txt", "VER_ITEM=2",
-                    "itemlist.txt", "#itemlist=2" & vbCrLf & "12345,新アイテム,100,5,," & vbCrLf,
+                    "itemlist.txt", "#itemlist=2" & vbCrLf & "12345,新アイテム,100,5,," & vbCrLf & "501,赤ポーション,63,,回復," & vbCrLf,
                     "ver_bottom.txt", "VER_BOTTOM=1",
                     "questlist_ver.txt", "#questlistver=2",
                     "questlist.txt", "#questlist=2" & vbCrLf & "新クエスト,0,1,新クエスト表示,,1," & vbCrLf,
@@ -40,7 +40,8 @@ Public Class UpdateCheckTests
                         Assert.Equal({"更新終了しました。再起動してください。"}, Check(f))
                         Assert.Equal("新Versionアプリ あり：Ver1001", f.LBL_ExistNewver.Text)
                         Assert.Contains("12345,新アイテム,100,5,,", Ui.ReadSjis(dir & "itemlist.dat"))
-                        Assert.Contains("501,赤ポーション", Ui.ReadSjis(dir & "itemlist.dat"))
+                        Assert.Contains("501,赤ポーション,63,7,回復,", Ui.ReadSjis(dir & "itemlist.dat"))
+                        Assert.Equal("38", f.RoItems.GetSelCostbyName("赤ポーション"))
                         Assert.Contains("新クエスト,0,1,新クエスト表示,,1,", Ui.ReadSjis(dir & "questlist.dat"))
                         Assert.Contains("new_map = 新MVP", Ui.ReadSjis(dir & "mvplist.dat"))
                         Assert.Contains("prt_maze03 = バフォメット", Ui.ReadSjis(dir & "mvplist.dat"))
