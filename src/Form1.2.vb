@@ -48,7 +48,8 @@ Public Class Form1
             myClient.Timeout = TimeSpan.FromSeconds(10)
 
             Try
-                response = Await myClient.GetAsync(target)
+                ' An error status, such as 404, is a failure too.
+                response = (Await myClient.GetAsync(target)).EnsureSuccessStatusCode()
             Catch ex As HttpRequestException
                 ' The "#err" prefix is what Readbuf_TextChanged matches to report the failure and
                 ' re-enable the version button.
@@ -152,7 +153,7 @@ Public Class Form1
 
             'ディスプレイに表示する文字列(resStrs)作成
             resStrs = res16
-            If resStrs <> "" AndAlso (resStrs.Substring(0, 1) <> "#" Or resStrs <> vbCrLf) Then
+            If resStrs <> "" AndAlso (resStrs.Substring(0, 1) <> "#" And resStrs <> vbCrLf) Then
                 BottomList.Items.Add(resStrs)
             End If
         End While
@@ -212,7 +213,7 @@ Public Class Form1
 
                 'ディスプレイに表示する文字列(resStrs)作成
                 resStrs = res16
-                If resStrs <> "" AndAlso (resStrs.Substring(0, 1) <> "#" Or resStrs <> vbCrLf) Then
+                If resStrs <> "" AndAlso (resStrs.Substring(0, 1) <> "#" And resStrs <> vbCrLf) Then
                     LB_Charname.Items.Add(resStrs)
                 End If
             End While
@@ -343,6 +344,9 @@ Public Class Form1
     ''' menu's End item. The position of a helper window is saved only while its checkbox is on.
     ''' </summary>
     Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If e.CloseReason = CloseReason.WindowsShutDown Then
+            eflg = True
+        End If
         If eflg = False Then
             Me.Visible = False
             e.Cancel = True
@@ -710,12 +714,16 @@ Public Class Form1
 
         ' Downward it stops at Count - 2 to skip the grid's new-row line. Example: with sPos 5,
         ' down scans rows 6 to Count - 2 and up scans rows 4 to 0.
-        For i = IIf(down, sPos + 1, sPos - 1) To IIf(down, ItemList.Rows.Count - 2, 0) Step IIf(down, 1, -1)
-            If Regex.IsMatch(ItemList.Rows(i).Cells(tt).Value.ToString, TB_Starget.Text) Then
-                sFlg = True
-                Exit For
-            End If
-        Next
+        Try
+            For i = IIf(down, sPos + 1, sPos - 1) To IIf(down, ItemList.Rows.Count - 2, 0) Step IIf(down, 1, -1)
+                If Regex.IsMatch(ItemList.Rows(i).Cells(tt).Value.ToString, TB_Starget.Text) Then
+                    sFlg = True
+                    Exit For
+                End If
+            Next
+        Catch ex As ArgumentException
+            ' A text that is no regular expression, such as "[", matches nothing.
+        End Try
 
         If sFlg Then
             ItemList.ClearSelection()
@@ -868,7 +876,7 @@ Public Class Form1
                 End If
             End While
 
-            rStream = New System.IO.StreamWriter(sFpass & "btext_.dat", False, System.Text.Encoding.GetEncoding(932))
+            rStream = New System.IO.StreamWriter(sFpass & "btext.dat", False, System.Text.Encoding.GetEncoding(932))
 
             For Each data As String In BottomList.Items
                 ' Single-space entries are not written.

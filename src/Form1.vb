@@ -164,7 +164,7 @@ Public Class Form1
             wStr = cReader.ReadLine
             wBin = sjis.GetBytes(wStr)
             data = UniCode.GetString(System.Text.Encoding.Convert(sjis, UniCode, wBin))
-            If data <> "" AndAlso (data.Substring(0, 1) <> "#" Or data <> vbCrLf) Then
+            If data <> "" AndAlso (data.Substring(0, 1) <> "#" And data <> vbCrLf) Then
                 Me.BottomList.Items.Add(data)
             End If
         Loop
@@ -207,7 +207,7 @@ Public Class Form1
                 wStr = cReader.ReadLine
                 wBin = sjis.GetBytes(wStr)
                 data = UniCode.GetString(System.Text.Encoding.Convert(sjis, UniCode, wBin))
-                If data <> "" AndAlso (data.Substring(0, 1) <> "#" Or data <> vbCrLf) Then
+                If data <> "" AndAlso (data.Substring(0, 1) <> "#" And data <> vbCrLf) Then
                     Me.LB_Charname.Items.Add(New CharacterInfo(data))
                 End If
             Loop
@@ -808,7 +808,8 @@ Public Class Form1
             Me.Timer1.Enabled = isWatch
 
         Catch ex As Exception
-
+            ' The next tick tries again, for example once the game has let go of the file.
+            Me.Timer1.Enabled = isWatch
             Exit Sub
         End Try
     End Sub
@@ -1120,20 +1121,24 @@ Public Class Form1
 
 
         bflg = False
-        For i = CType(IIf(d, sPos + 1, sPos - 1), Integer) To _
-            CType(IIf(d, Me.ItemList.Rows.Count - 2, 0), Integer) Step _
-            CType(IIf(d, 1, -1), Integer)
+        Try
+            For i = CType(IIf(d, sPos + 1, sPos - 1), Integer) To _
+                CType(IIf(d, Me.ItemList.Rows.Count - 2, 0), Integer) Step _
+                CType(IIf(d, 1, -1), Integer)
 
-            If System.Text.RegularExpressions.Regex.IsMatch(
-                Me.ItemList.Rows(i).Cells(iCol).Value.ToString,
-                Me.TB_Starget.Text) Then
+                If System.Text.RegularExpressions.Regex.IsMatch(
+                    Me.ItemList.Rows(i).Cells(iCol).Value.ToString,
+                    Me.TB_Starget.Text) Then
 
-                bflg = True
-                Exit For
+                    bflg = True
+                    Exit For
 
-            End If
+                End If
 
-        Next i
+            Next i
+        Catch ex As ArgumentException
+            ' A text that is no regular expression, such as "[", matches nothing.
+        End Try
 
         If bflg Then
             Me.ItemList.ClearSelection()
@@ -1576,9 +1581,8 @@ Public Class Form1
 
     ''' <summary>
     ''' Builds one alternation, such as "^A : (.)|^B : (.)|^&lt;fixed sender&gt; : (.)", from the
-    ''' registered names plus one fixed extra sender. Names are inserted unescaped, so regex
-    ''' characters in a name act as pattern syntax. With no names registered, the result is False
-    ''' before any pattern is built.
+    ''' registered names plus one fixed extra sender. Names are escaped, so a name matches only
+    ''' itself. With no names registered, the result is False before any pattern is built.
     ''' </summary>
     Public Function isPermitedChar(txt As String) As Boolean
         Dim bflg As Boolean = False
@@ -1586,7 +1590,7 @@ Public Class Form1
         If LB_Charname.Items.Count = 0 Then Return False
 
         For Each item As CharacterInfo In LB_Charname.Items
-            mtxt = mtxt & "|^" & item.CharacterName & " : (.)"
+            mtxt = mtxt & "|^" & System.Text.RegularExpressions.Regex.Escape(item.CharacterName) & " : (.)"
         Next
         mtxt = mtxt & "|^ROTR連携 : (.)"
 
@@ -1707,8 +1711,8 @@ Public Class Form1
     End Sub
     ''' <summary>
     ''' The text is written to T_PATH plus "_" and then moved into place, so the watcher never reads
-    ''' a half-written log. Nothing is done if the temporary file already exists. The move requires
-    ''' that T_PATH does not exist yet.
+    ''' a half-written log. Nothing is done if the temporary file already exists. When T_PATH
+    ''' already holds a log that is not read yet, the text is added to its end.
     ''' </summary>
     Public Sub CreateChatfile(txt As String)
         Dim targetfile As String = MeOpt.GetString("T_PATH") & "_"
@@ -1718,7 +1722,12 @@ Public Class Form1
             ctmp.Write(txt & vbCrLf)
             ctmp.Close()
 
-            IO.File.Move(targetfile, MeOpt.GetString("T_PATH"))
+            If IO.File.Exists(MeOpt.GetString("T_PATH")) Then
+                IO.File.AppendAllText(MeOpt.GetString("T_PATH"), IO.File.ReadAllText(targetfile, System.Text.Encoding.GetEncoding("shift_jis")), System.Text.Encoding.GetEncoding("shift_jis"))
+                IO.File.Delete(targetfile)
+            Else
+                IO.File.Move(targetfile, MeOpt.GetString("T_PATH"))
+            End If
         End If
     End Sub
 
@@ -1924,7 +1933,8 @@ Public Class Form1
             Try
                 ' GetAsync buffers the whole body by default, so the content can still be read
                 ' below after the client has been disposed.
-                response = Await client.GetAsync(uri)
+                ' An error status, such as 404, is a failure too.
+                response = (Await client.GetAsync(uri)).EnsureSuccessStatusCode()
             Catch ex As System.Net.Http.HttpRequestException
                 result = "#err" & vbCr & "例外発生!"
                 Dim inner As Exception = ex

@@ -134,7 +134,7 @@ Public Class SearchItem
 
         str = ""
         For Each item As String In Form1.LB_Charname.Items
-            str = str & item.ToString() & "|"
+            str = str & Regex.Escape(item.ToString()) & "|"
         Next
         ' With no character names, a fixed pattern still gives rCalk a value, so setData can
         ' always call Match.
@@ -440,7 +440,7 @@ Public Class SearchItem
             pattern = "\[衣装\] .+が装備"
         ElseIf Form1.RB_4char.Checked Then
             For Each c In Form1.LB_Charname.Items
-                pattern = pattern + "|^" + c + " : (.)\1\1\1"
+                pattern = pattern + "|^" + Regex.Escape(c) + " : (.)\1\1\1"
             Next
             If pattern <> "" Then pattern = pattern.Substring(1)
         ElseIf Form1.TB_cutText.Text <> "" Then

@@ -134,7 +134,7 @@ Public Class SearchItem
         tmp = ""
         For Each cp As CharacterInfo In Form1.LB_Charname.Items
             If cp.CharacterName <> Nothing Then
-                tmp = tmp & cp.CharacterName & "|"
+                tmp = tmp & Regex.Escape(cp.CharacterName) & "|"
             End If
         Next
 
@@ -521,7 +521,7 @@ Public Class SearchItem
             For Each cp As CharacterInfo In Form1.LB_Charname.Items
                 If cp.CharacterName <> Nothing Then
                     ' Matches a named character saying the same character four times in a row.
-                    tmp = tmp & "|^" & cp.CharacterName & " : (?<c>.)\k<c>\k<c>\k<c>"
+                    tmp = tmp & "|^" & Regex.Escape(cp.CharacterName) & " : (?<c>.)\k<c>\k<c>\k<c>"
                 End If
             Next
             If tmp <> "" Then tmp = tmp.Substring(1) Else tmp = "yamadahanako"

@@ -94,9 +94,8 @@ Public Class cOpt
             If s <> "" Then
                 If s.Substring(0, 1) <> "#" Then
                     sarray = s.Split("=")
-                    ' Lines with more than one = are left as they are, so a value containing = is
-                    ' never refreshed here.
-                    If sarray.Length = 2 Then
+                    ' The key is the text before the first =, so a value may itself contain =.
+                    If sarray.Length >= 2 Then
                         Dim c As DataRow
                         c = MyBase.Rows.Find(sarray.GetValue(0).ToString.Trim)
                         If c IsNot Nothing Then

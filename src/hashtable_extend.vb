@@ -46,8 +46,8 @@ Module hashtable_extend
             line = sr.ReadLine()
             ' A line is a comment only when "#" is its first character.
             If line <> "" AndAlso line.Substring(0, 1) <> "#" Then
-                Dim variable As String() = line.Split("=")
-                ' A line with a second "=" splits into three or more parts and is skipped.
+                ' Splits at the first "=", so a value may itself contain "=".
+                Dim variable As String() = line.Split(New Char() {"="c}, 2)
                 If variable.Length = 2 Then
                     ' A key that appears twice takes its last value.
                     ht(variable(0).ToString().Trim) = variable(1).ToString().Trim

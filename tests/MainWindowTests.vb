@@ -55,11 +55,13 @@ Public Class MainWindowTests
         Ui.Run(
             Sub(dir)
                 Dim f = Ui.StartMain()
-                Ui.Dialogs(Sub() Ui.Press(f.BTN_SetChat),
-                           Function(d)
-                               CType(d, PathDialog).TB_Path.Text = dir & "Chat/Chat.txt"
-                               Return Ui.Click(CType(d, PathDialog).BTN_OK)
-                           End Function)
+                For Each p In {"Chat=1/Chat.txt", "Chat/Chat.txt"}
+                    Ui.Dialogs(Sub() Ui.Press(f.BTN_SetChat),
+                               Function(d)
+                                   CType(d, PathDialog).TB_Path.Text = dir & p
+                                   Return Ui.Click(CType(d, PathDialog).BTN_OK)
+                               End Function)
+                Next
                 Ui.Dialogs(Sub() Ui.Press(f.BTN_SetChat),
                            Function(d)
                                CType(d, PathDialog).TB_Path.Text = "elsewhere.txt"
@@ -132,6 +134,12 @@ Public Class MainWindowTests
                 Dim kept = Path.GetFileName(Directory.GetFiles(dir & "Chat").Single())
                 Assert.Matches("^Chat_\d{6}_\d{6}_\d{3}\.txt$", kept)
                 Assert.Contains("LOG_RENAME = 1", Ui.ReadSjis(dir & "CAnalyze.ini"))
+                Using locked As New FileStream(chat, FileMode.Create, FileAccess.Write, FileShare.None)
+                    locked.WriteByte(65)
+                    locked.Flush()
+                    Ui.Pump(3000)
+                End Using
+                Ui.WaitFor(Function() Not File.Exists(chat))
             End Sub)
     End Sub
 
@@ -208,6 +216,8 @@ Public Class MainWindowTests
                 Assert.Equal({"リストの最後まで検索しました。"}, shown)
                 Ui.Key(f.TB_Starget, Keys.Enter)
                 Assert.Equal("橙ポーション", Selected(f))
+                f.TB_Starget.Text = "["
+                Assert.Equal({"リストの最後まで検索しました。"}, Ui.Dialogs(Sub() Ui.Press(f.BTN_SearchItem)))
                 f.ItemList.Rows(0).Cells("text").Value = "メモ"
                 Ui.Press(f.BTN_SItem)
                 Assert.Contains("501,赤ポーション,50,7,メモ,", Ui.ReadSjis(dir & "itemlist.dat"))
