@@ -138,8 +138,9 @@ Public Class ItemMan
             End If
         Next
         ' This must come before the check, because CheckedChanged reads TB_TID into ac. If the box
-        ' is already checked, no event fires and ac is not reset.
+        ' is already checked, no event fires, so ac is set here too.
         TB_TID.Text = "501"
+        ac = 501
         If CheckBox1.Checked = False Then
             CheckBox1.Checked = True
         End If
@@ -147,15 +148,15 @@ Public Class ItemMan
     End Sub
 
     Sub getItemAuto()
-        ' Skips ids that already have a weight and fetches at most one page per call. Past 35000
-        ' it saves and returns without fetching.
+        ' Skips ids that already have a weight and fetches at most one page per call, starting at
+        ' ac itself (GetItemData moves ac on). Past 35000 it saves and returns without fetching.
         While ac <= 35000
-            ac += 1
-            If (ac > 35000) Then
-                Form1.SaveItem()
-                Exit Sub
-            End If
             If Form1.RoItems.isNeedGetWeight(ac.ToString()) = False Then
+                ac += 1
+                If (ac > 35000) Then
+                    Form1.SaveItem()
+                    Exit Sub
+                End If
                 Continue While
             End If
             TB_URL.Text = "http://roween.lies.jp/" & ac.ToString & ".html"
@@ -184,7 +185,7 @@ Public Class ItemMan
     End Sub
 
     Private Async Sub GetHtml(Optional sw As Boolean = True)
-        Dim rUri As New Uri(TB_URL.Text)
+        Dim rUri As Uri
 
         Using myclient As New HttpClient()
 
@@ -200,6 +201,7 @@ Public Class ItemMan
             Try
                 'webページのhtmlを取得
                 If sw Then
+                    rUri = New Uri(TB_URL.Text)
                     str = Await myclient.GetStringAsync(rUri)
                     TB_Roween.Text = str
                 End If
@@ -214,12 +216,16 @@ Public Class ItemMan
                     str += vbCr & "例外メッセージ: {" & ex_tmp.Message & "}"
                     ex_tmp = ex_tmp.InnerException
                 Loop While (ex_tmp IsNot Nothing)
+                TB_Roween.Text = str
 
             Catch ex As TaskCanceledException
                 str = vbCr & "タイムアウト!"
                 Dim ex_tmp As System.Exception = ex
                 str += vbCr & "例外メッセージ: {" & ex_tmp.Message & "}"
-
+                TB_Roween.Text = str
+            Catch ex As UriFormatException
+                str = vbCr & "例外発生!" & vbCr & "例外メッセージ: {" & ex.Message & "}"
+                TB_Roween.Text = str
             End Try
 
         End Using

@@ -172,7 +172,10 @@ Public Class ItemMan
                 Form1.RoItems.SetRow(itm.Groups(1).ToString(), nm, "", "", "")
             End If
         Next
+        maxID = Form1.RoItems.searchMaxID()
         TB_TID.Text = "501"
+        ' A box already checked raises no CheckedChanged, so ac is set here too.
+        ac = 501
         If Not CheckBox1.Checked Then
             CheckBox1.Checked = True
         End If
@@ -202,6 +205,8 @@ Public Class ItemMan
         ' maxID bounds the weight scan that getItemAuto runs, up to the highest ID this page added.
         maxID = Form1.RoItems.searchMaxID()
         TB_TID.Text = "501"
+        ' A box already checked raises no CheckedChanged, so ac is set here too.
+        ac = 501
         If Not CheckBox1.Checked Then
             CheckBox1.Checked = True
         End If
@@ -251,6 +256,10 @@ Public Class ItemMan
         TB_URL.Text = "https://rotool.gungho.jp/item/501"
         If CB_hist.Checked Then
             TB_URL.Text = "https://itemlist.example/changelog.php"
+            ' The history page is read first; GetItemList then starts the scan.
+            cmode = "getitemlist"
+            GetHtml()
+            Exit Sub
         End If
         If Not CheckBox1.Checked Then
             CheckBox1.Checked = True
@@ -391,7 +400,7 @@ Public Class ItemMan
             Net.SecurityProtocolType.Tls11 Or
             Net.SecurityProtocolType.Tls12
 
-        Dim url As New Uri(TB_URL.Text)
+        Dim url As Uri
         Using hc As New HttpClient()
             Dim result As String
             hc.DefaultRequestHeaders.Add("User-Agent", "Mozilla/5.0 (Windows NT 6.3; Trident/7.0; rv:11.0) like Gecko")
@@ -400,6 +409,7 @@ Public Class ItemMan
 
             Try
                 If sw Then
+                    url = New Uri(TB_URL.Text)
                     result = Await hc.GetStringAsync(url)
                     TB_Roween.Text = result
                 End If
@@ -420,6 +430,11 @@ Public Class ItemMan
                 result = vbCr & "タイムアウト!" & Date.Now.ToString("yyyy/MM/dd HH:mm:ss.fff")
                 result = result + vbCrLf & "例外メッセージ: {" & e.Message & "}"
 
+                TB_Roween.Text = result
+            Catch ufe As UriFormatException
+                ' An empty or malformed URL is reported as a failed request is.
+                result = vbCr & "例外発生!" & Date.Now.ToString("yyyy/MM/dd HH:mm:ss.fff")
+                result = result + vbCrLf & "例外メッセージ: {" & ufe.Message & "}"
                 TB_Roween.Text = result
             End Try
 

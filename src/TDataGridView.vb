@@ -20,7 +20,7 @@ Public Class TDataGridView
         If e.KeyCode = Keys.Delete Then
             ' Delete clears only the current cell, not every selected cell, and leaves a read-only
             ' cell alone.
-            If Me.Item(colIdx, rowIdx).ReadOnly = False Then Me.Item(colIdx, rowIdx).Value = ""
+            If rowIdx >= 0 AndAlso Me.Item(colIdx, rowIdx).ReadOnly = False Then Me.Item(colIdx, rowIdx).Value = ""
             e.SuppressKeyPress = True
         End If
 
@@ -55,7 +55,8 @@ Public Class TDataGridView
     End Sub
     Private Sub PasteLine()
         Dim copy() As String
-        copy = Clipboard.GetText.Split(","c)
+        ' A copied row ends with a line break, which is no part of its last field.
+        copy = Clipboard.GetText.TrimEnd(vbCr, vbLf).Split(","c)
 
         ' The clipboard text is split on every comma, so a 4-column grid needs exactly 3 commas.
         If copy.Count <> Me.ColumnCount Then
@@ -75,16 +76,18 @@ Public Class TDataGridView
         Next
     End Sub
     Private Sub CopyCell(tx As Integer, ty As Integer)
-        Clipboard.SetText(Me.Item(tx, ty).Value)
+        ' With no current cell, or an empty one, there is no text to copy.
+        If ty >= 0 AndAlso Convert.ToString(Me.Item(tx, ty).Value) <> "" Then Clipboard.SetText(Me.Item(tx, ty).Value)
     End Sub
     Private Sub PasteCell(tx As Integer, ty As Integer)
-        Me.Item(tx, ty).Value = Clipboard.GetText()
+        If ty >= 0 Then Me.Item(tx, ty).Value = Clipboard.GetText()
     End Sub
 
     Public Function GetWidth() As Integer
         Dim x As Integer = 0
-        ' Scans row 1 from column 0 and stops at the first cell whose text is empty.
-        While (Me.Item(x, 1).Value.ToString() <> "")
+        ' Scans row 1 from column 0 and stops at the first cell whose text is empty, or after the
+        ' last column.
+        While (x < Me.ColumnCount AndAlso Convert.ToString(Me.Item(x, 1).Value) <> "")
             x += 1
         End While
         Return x
@@ -92,7 +95,7 @@ Public Class TDataGridView
 
     Public Function GetHeight() As Integer
         Dim y As Integer = 0
-        While (Me.Item(0, y).Value.ToString() <> "")
+        While (y < Me.RowCount AndAlso Convert.ToString(Me.Item(0, y).Value) <> "")
             y += 1
         End While
         Return y

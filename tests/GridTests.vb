@@ -26,6 +26,11 @@ Public Class GridTests
                 Ui.Key(g, Keys.Delete)
                 Assert.Equal("", g.Rows(1).Cells(1).Value)
                 Assert.Equal("バフォメット", g.Rows(0).Cells(1).Value)
+                Ui.Key(g, Keys.Control Or Keys.C)
+                Assert.Equal("バフォメット", Clipboard.GetText())
+                g.CurrentCell = Nothing
+                Ui.Key(g, Keys.Delete)
+                Ui.Key(g, Keys.Control Or Keys.C)
             End Sub)
     End Sub
 
@@ -42,6 +47,9 @@ Public Class GridTests
                 g.Rows(1).Selected = True
                 Assert.Empty(Ui.Dialogs(Sub() Ui.Key(g, Keys.Control Or Keys.V)))
                 Assert.Equal({"moc_pryd06", "バフォメット", "メモ"}, {g.Rows(1).Cells(0).Value, g.Rows(1).Cells(1).Value, g.Rows(1).Cells(2).Value})
+                Clipboard.SetText("prt_maze03,バフォメット,メモ2" & vbCrLf)
+                Ui.Key(g, Keys.Control Or Keys.V)
+                Assert.Equal("メモ2", g.Rows(1).Cells(2).Value)
                 Clipboard.SetText("a,b")
                 Assert.Equal({"Not match CSVcount(2)."}, Ui.Dialogs(Sub() Ui.Key(g, Keys.Control Or Keys.V)))
                 Assert.Equal("バフォメット", g.Rows(1).Cells(1).Value)

@@ -63,6 +63,9 @@ Public Class ItemManTests
                         Ui.Press(im.BTN_Connect)
                         Ui.WaitFor(Function() im.TB_TID.Text = "1103")
                         Assert.Equal({"[衣装] 帽子", "0", "0"}, {Items().GetName("1102"), Items().GetWeight("1102"), Items().GetCost("1102")})
+                        im.TB_URL.Text = ""
+                        Ui.Press(im.BTN_Connect)
+                        Assert.Contains("例外発生!", im.TB_Roween.Text)
                     End Sub)
             End Sub)
     End Sub
@@ -94,6 +97,15 @@ Public Class ItemManTests
                             Assert.Equal({"2302", "2303", "25001", "25002"}, asked)
                             Assert.Equal({"赤ポーション", "2303", "25001"}, {Items().GetName("501"), Items().GetName("2303"), Items().GetName("25001")})
                             Assert.Contains("25002,25002,", Ui.ReadSjis(dir & "itemlist.dat"))
+                            ' With the history box, the history page is asked first and the scan waits for it.
+                            For Each id In {"2302", "2303", "25001", "25002"}
+                                Items().setWeighttoId(id, "1")
+                            Next
+                            im.CB_hist.Checked = True
+                            Dim toggles As Integer = 0
+                            AddHandler im.CheckBox1.CheckedChanged, Sub() toggles += 1
+                            Assert.Empty(Ui.Dialogs(Sub() Ui.Press(im.Button1)))
+                            Assert.Equal({"End."}, Ui.Dialogs(Sub() Ui.WaitFor(Function() toggles = 2)))
                         Finally
                             Environment.SetEnvironmentVariable("https_proxy", Nothing)
                         End Try
