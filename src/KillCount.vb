@@ -127,7 +127,8 @@ Public Class KillCount
         cLogged.Clear()
         QList.Clear()
         s = New StringReader(Form1.Readbuf.Text)
-        Do While s.Peek() > -1
+        ' A line still held in cline when the text ends is handled too.
+        Do While s.Peek() > -1 OrElse cline <> ""
             ' cline holds a line read ahead while checking for a wrapped kill line. When set, it
             ' is processed before anything new is read.
             If cline <> "" Then
@@ -409,9 +410,15 @@ Public Class KillCount
     Private Sub BTN_tgtSearch_Click(sender As Object, e As EventArgs) Handles BTN_tgtSearch.Click
         Dim flg As Integer = -1
         Dim idx As Integer = 0
-        ' The text is inserted into the pattern unescaped, so regex syntax works, and an invalid
-        ' pattern makes the Regex constructor throw.
-        Dim reg As New Regex("(.*?)" + TB_ctarget.Text + "(.*)", RegexOptions.IgnoreCase)
+        ' The text is inserted into the pattern unescaped, so regex syntax works. An invalid
+        ' pattern, such as "(", matches nothing.
+        Dim reg As Regex
+        Try
+            reg = New Regex("(.*?)" + TB_ctarget.Text + "(.*)", RegexOptions.IgnoreCase)
+        Catch ex As ArgumentException
+            Dim tm As New TMsgBox("該当する登録なし", MsgBoxStyle.OkOnly)
+            Exit Sub
+        End Try
 
 
         If LB_ctarget.Items.Count = 0 Then Exit Sub
@@ -518,7 +525,14 @@ Public Class KillCount
     Private Sub BTN_tgtSearch2_Click(sender As Object, e As EventArgs) Handles BTN_tgtSearch2.Click
         Dim flg As Integer = -1
         Dim searchROT As Boolean = False
-        Dim reg As New Regex("(.*?)" + TB_ctarget2.Text + "(.*)", RegexOptions.IgnoreCase)
+        Dim reg As Regex
+        Try
+            reg = New Regex("(.*?)" + TB_ctarget2.Text + "(.*)", RegexOptions.IgnoreCase)
+        Catch ex As ArgumentException
+            ' An invalid pattern, such as "(", matches nothing.
+            MsgBox("該当なし")
+            Exit Sub
+        End Try
         ' This starts one row below the first displayed row. The first empty name cell wraps the
         ' search to row 0, and the second one reports no match.
         Dim tgtRow As Integer = Me.TDGV_MapvsMvp.FirstDisplayedScrollingRowIndex + 1

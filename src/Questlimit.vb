@@ -48,7 +48,7 @@ Public Class Questlimit
         dtt = New List(Of String)
 
         '区切り線表示用正規表現
-        rCutline = New Regex(Form1.LChat.Text.Replace("\", "\\"), RegexOptions.IgnoreCase)
+        rCutline = New Regex(Regex.Escape(Form1.LChat.Text), RegexOptions.IgnoreCase)
 
         ' The column setup below depends on the bound table providing the columns name, date,
         ' state, sortkey and fav, in that order.
@@ -163,7 +163,8 @@ Public Class Questlimit
             'rCutLineがマッチするものを削除し、その後のメモリアルダンジョンのキャラ登録を行う
             cci = New StringReader(Form1.Readbuf.Text)
 
-            While cci.Peek > -1
+            ' A line still held in tstr when the text ends is handled too.
+            While cci.Peek > -1 OrElse tstr <> ""
                 ' tstr holds a line already read ahead while looking for the second half of a
                 ' wrapped message. When it is set, it is handled as the current line before the
                 ' reader is advanced again.
@@ -694,7 +695,8 @@ Public Class Questlimit
 
                 End If
 
-                MotherList.SetRow(wQuestinfo.TB_Gameid.Text, questtype, wQuestinfo.Num_DayInterval.Value.ToString, wQuestinfo.TB_Showname.Text, "", "1")
+                ' The edited row keeps its free text and its enable flag.
+                MotherList.SetRow(wQuestinfo.TB_Gameid.Text, questtype, wQuestinfo.Num_DayInterval.Value.ToString, wQuestinfo.TB_Showname.Text, MotherList.GetText(tgtrow), IIf(tgtrow = "" OrElse MotherList.isExistKey(tgtrow), "1", "0"))
             End If
 
         End If

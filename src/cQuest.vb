@@ -63,10 +63,9 @@ Public Class cCharaQuest
             r("name") = key
             r("date") = ondate
             r("state") = state
-            ' On an existing row fav is cleared unless the caller passes "nochange". The fav
-            ' argument is stored only when a new row is created.
+            ' On an existing row fav is replaced unless the caller passes "nochange".
             If fav <> "nochange" Then
-                r("fav") = ""
+                r("fav") = fav
             End If
             Columns("name").ReadOnly = True
         Else
@@ -406,9 +405,9 @@ Readnext:
             If mstr = "" Then GoTo Readnext
             If mstr.Substring(0, 1) = "#" Then GoTo Readnext    ' コメント
             If mstr.IndexOf(",") = -1 Then GoTo Readnext       ' カンマ編集
-            ' The padding guarantees sp(0) to sp(4) only. sp(5) exists when the line itself holds
-            ' at least two commas, e.g. "a,b,c" splits to a, b, c, "", "", "".
-            mstr += ",,,"
+            ' The padding guarantees sp(0) to sp(5). For example, "a,b" splits to a, b, "", "",
+            ' "", "".
+            mstr += ",,,,"
             sp = mstr.Split(",")
             SetRow(sp(0), sp(1), sp(2), sp(3), sp(4), sp(5))
 
@@ -450,9 +449,9 @@ Readnext:
 
         'ユーザファイルの保存
         For Each r In Rows
-            ' r(5) is the Boolean itself and prints as "True" or "False". LoadOpt reads both as
-            ' enabled, since only "0" disables.
-            sbuf = r(0).ToString & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & "," & r(4).ToString & "," & r(5).ToString & ","
+            ' enable is written as 1 or 0, as SaveNewOpt does, since LoadOpt takes only "0" as
+            ' disabled.
+            sbuf = r(0).ToString & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & "," & r(4).ToString & "," & IIf(r.Item(5), 1, 0) & ","
             dt += sbuf & vbCrLf
         Next
 
@@ -764,7 +763,8 @@ Readnext:
         Dim r As DataRow
 
         r = Rows.Find(key)
-        If r IsNot Nothing Then
+        ' This table has no weight column, so every key gives "".
+        If r IsNot Nothing AndAlso Columns.Contains("weight") Then
             Return r("weight").ToString
         End If
         Return ""
@@ -775,7 +775,8 @@ Readnext:
         Dim r As DataRow
 
         r = Rows.Find(key)
-        If r IsNot Nothing Then
+        ' This table has no cost column, so every key gives "".
+        If r IsNot Nothing AndAlso Columns.Contains("cost") Then
             Return r("cost").ToString
         End If
         Return ""

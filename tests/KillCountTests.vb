@@ -43,9 +43,11 @@ Public Class KillCountTests
     Public Sub AnUnclosedBracketLineAtTheEndIsNotJoinedAndTheLinesBeforeItCount()
         Ui.Run(
             Sub(dir)
-                Dim kc = Open(dir)
+                Dim kc = Open(dir, "Alice")
                 kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 1, 3), "[お知らせ]まもなくメンテナンスを開始します。"))
                 Assert.Equal({"|Q1|ポリン|3|1"}, Rows(kc))
+                kc.execUpdate(Ui.Chat("[お知らせ]まもなくメンテナンスを開始します。", "Alice : 討伐：オシリス"))
+                Assert.Equal({"|Q1|ポリン|3|1", "済|手動登録|オシリス|1|1"}, Rows(kc))
             End Sub)
     End Sub
 

@@ -86,6 +86,8 @@ Public Class QuestlimitTests
                 Dim q = Open(dir)
                 q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)", "メモリアルダンジョン[エンドレスタワー] が消滅しました"))
                 Assert.Contains("MD1表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
+                q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)", "仲間パーティーのAliceパーティー員が", "MD0 クエストが削除されました。"))
+                Assert.Contains("MD0表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
             End Sub)
     End Sub
 
@@ -174,9 +176,11 @@ Public Class QuestlimitTests
                 Assert.False(q.isExistQuestlist("消すMD"))
                 Ui.Press(q.BTN_Savequest)
 
+                File.AppendAllText(dir & "questlist.dat", "短MD,0" & vbCrLf, Text.Encoding.GetEncoding(932))
                 Dim f = Ui.Restart()
-                f.CB_Quest.Checked = True
+                Assert.Empty(Ui.Dialogs(Sub() f.CB_Quest.Checked = True))
                 q = Ui.Win(Of Questlimit)()
+                Assert.True(q.isExistQuestlist("短MD"))
                 Assert.True(q.isExistQuestlist("新MD"))
                 Assert.False(q.isExistQuestlist("消すMD"))
                 Assert.Equal("改名", q.MotherList.GetQuestname("新MD"))
