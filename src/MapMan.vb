@@ -125,7 +125,7 @@ Public Class MapMan
         ''幅の再調整
         If DGV IsNot Nothing Then
             If DGV.Columns("text") IsNot Nothing Then
-                DGV.Columns("text").Width = DGV.Width - 300
+                DGV.Columns("text").Width = Math.Max(DGV.Columns("text").MinimumWidth, DGV.Width - 300)
             End If
         End If
     End Sub
@@ -204,8 +204,8 @@ Public Class MapMan
                 temp = line.Split(vbTab)
                 ' Memo lines are tab separated and are written as third field, first, second, then
                 ' the fixed 1 and 5 and an empty last field. For example "10<TAB>20<TAB>shop"
-                ' becomes "shop,10,20,1,5,". A non-empty line needs at least three fields.
-                otext = otext + temp(2) + "," + temp(0) + "," + temp(1) + ",1,5," + vbCrLf
+                ' becomes "shop,10,20,1,5,". A line with fewer than three fields is skipped.
+                If temp.Length >= 3 Then otext = otext + temp(2) + "," + temp(0) + "," + temp(1) + ",1,5," + vbCrLf
             End If
         End While
         sr.Close()
@@ -247,10 +247,10 @@ Public Class MapMan
     Private Sub DGV_Cellvaluechange(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellValueChanged
         If e.RowIndex <= 1 Then GoTo ENDLINE
         If DGV.Rows(e.RowIndex - 1).Cells(0).Value = "" Then DGV.Rows(e.RowIndex).Cells(0).Value = "tmp"
-        If DGV.Rows(e.RowIndex - 1).Cells(1).Value = "" Then DGV.Rows(e.RowIndex).Cells(0).Value = "0"
-        If DGV.Rows(e.RowIndex - 1).Cells(2).Value = "" Then DGV.Rows(e.RowIndex).Cells(0).Value = "0"
-        If DGV.Rows(e.RowIndex - 1).Cells(3).Value = "" Then DGV.Rows(e.RowIndex).Cells(0).Value = "3"
-        If DGV.Rows(e.RowIndex - 1).Cells(4).Value = "" Then DGV.Rows(e.RowIndex).Cells(0).Value = "3"
+        If DGV.Rows(e.RowIndex - 1).Cells(1).Value = "" Then DGV.Rows(e.RowIndex).Cells(1).Value = "0"
+        If DGV.Rows(e.RowIndex - 1).Cells(2).Value = "" Then DGV.Rows(e.RowIndex).Cells(2).Value = "0"
+        If DGV.Rows(e.RowIndex - 1).Cells(3).Value = "" Then DGV.Rows(e.RowIndex).Cells(3).Value = "3"
+        If DGV.Rows(e.RowIndex - 1).Cells(4).Value = "" Then DGV.Rows(e.RowIndex).Cells(4).Value = "3"
 
 ' Every value change redraws the map, including changes to rows 0 and 1, which jump straight here.
 ENDLINE:
@@ -458,7 +458,7 @@ ENDLINE:
         Dim newobj As String = ""
         Dim tgtrow As DataGridViewRow = Nothing
         Dim m As Match
-        If TB_MName.Text = "" Then Exit Sub
+        If TB_MName.Text = "" OrElse LB_WhereList.SelectedItem Is Nothing Then Exit Sub
         m = rMap.Match(LB_WhereList.SelectedItem.ToString())
         If Not m.Success Then Exit Sub
         ' StrComp returns 0 only for equal strings. Any other result counts as True, so the line
@@ -576,8 +576,8 @@ ENDLINE:
     Private Sub ListBox1_DrawItem(sender As Object, e As DrawItemEventArgs) Handles LB_HWItem.DrawItem
         If e.Index >= 0 Then
             Dim itemText As String = LB_HWItem.Items(e.Index).ToString()
-            ' Lines shorter than three characters are not painted.
-            If itemText.Length >= 3 Then
+            ' Lines shorter than six characters are not painted.
+            If itemText.Length >= 6 Then
                 ' List lines must keep their three-digit number at offset 3 to match
                 ' existingNumbers.
                 Dim numericPart As String = itemText.Substring(3, 3)
@@ -605,8 +605,8 @@ ENDLINE:
     End Sub
 
     Private Sub LB_HWItem_DoubleClick(sender As Object, e As EventArgs) Handles LB_HWItem.DoubleClick
-        If LB_HWItem.SelectedItem IsNot Nothing Then
-            ' Copies the text from the eighth character onward.
+        If LB_HWItem.SelectedItem IsNot Nothing AndAlso LB_HWItem.SelectedItem.ToString().Length > 7 Then
+            ' Copies the text from the eighth character onward; a shorter line has none.
             Clipboard.SetText(LB_HWItem.SelectedItem.ToString().Substring(7))
         End If
     End Sub

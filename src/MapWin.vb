@@ -56,6 +56,10 @@ Public Class MapWin
     Public Sub UpdateMap()
         Dim p As PictureBox
         For Each k In ObjControls.Keys
+            ' Its drawn mark goes too, as in resetMap.
+            If ObjControls(k).Image IsNot Nothing Then
+                ObjControls(k).Image.Dispose()
+            End If
             ObjControls(k).Dispose()
         Next
         ObjControls.Clear()
@@ -314,12 +318,15 @@ Public Class MapWin
                             If m.Groups(4) IsNot Nothing Then
                                 For Each sw As String In m.Groups(4).ToString.Split(" ")
                                     r = sw.Split("=")
-                                    Select Case r(0)
-                                        Case "style"
-                                            ts = Integer.Parse(r(1))
-                                        Case "size"
-                                            tsize = Integer.Parse(r(1))
-                                    End Select
+                                    ' Only "style=n" and "size=n" with a whole number n count; other words are text.
+                                    If r.Length = 2 AndAlso Integer.TryParse(r(1), Nothing) Then
+                                        Select Case r(0)
+                                            Case "style"
+                                                ts = Integer.Parse(r(1))
+                                            Case "size"
+                                                tsize = Integer.Parse(r(1))
+                                        End Select
+                                    End If
                                 Next
 
                             End If
@@ -556,7 +563,7 @@ Public Class MapWin
                     w = Integer.Parse(par.TB_Px.Text) * Me.Width
                 End If
 
-                If Integer.Parse(par.TB_H.Text) - mousePoint.Y <> 0 Then
+                If Me.Height - mousePoint.Y <> 0 Then
                     h = (Integer.Parse(par.TB_Py.Text) * Me.Height) / (Me.Height - mousePoint.Y)
                 Else
                     h = Integer.Parse(par.TB_Py.Text) * Me.Height

@@ -84,6 +84,8 @@ Public Class SetObjIcon
 
 
     Private Sub drawMark(ByRef p As PictureBox, type As Integer, c As Color)
+        ' The mark of the previous preview is released before a new one is drawn.
+        If p.Image IsNot Nothing Then p.Image.Dispose()
         p.Image = New Bitmap(p.Width, p.Height)
         Dim g As Graphics = Graphics.FromImage(p.Image)
         Dim pen As New Pen(c, 2)

@@ -222,8 +222,9 @@ Public Class cMObj
             If Normalization(r) = False Then
                 Return False
             End If
-            ' Rows whose text starts with 一時入力 stay in the table but are not written.
-            If r(5).ToString.StartsWith("一時入力") = False Then
+            ' Rows whose text starts with 一時入力 stay in the table but are not written, nor is a
+            ' "size" row that LoadOpt read, since the header above carries the size.
+            If r(5).ToString.StartsWith("一時入力") = False And r(0).ToString <> "size" Then
                 buf = r(0).ToString & "," &
                         r(1).ToString & "," &
                         r(2).ToString & "," &

@@ -42,6 +42,8 @@ Public Class MapTests
                 Feed("Bob(map01) : 121, 86", "Bob : こんにちは", "Bob : 30, 40", "Alice : 10, 20 style=23 size=9")
                 Assert.Equal({"Alice,10,20,23,9,一時登録", "shop,10,20,1,5,店"}, Objects(m))
                 Assert.Contains("Alice,10,20,23,9,一時登録", Ui.ReadSjis(dir & "mapinfo/_map01.dat"))
+                Feed("Alice : 11, 21 size")
+                Assert.Contains("Alice,11,21,4,5,一時登録", Objects(m))
                 Feed("Bob(map01) : 121, 86", "Bob : こんにちは", "Bob : 30, 40")
                 Assert.Equal(2, Objects(m).Length)
                 Ui.WriteSjis(dir & "mapinfo/_map03.dat", "size,200,100,1,1,dummy" & vbCrLf)
@@ -99,6 +101,10 @@ Public Class MapTests
                 m.CB_GroupID.SelectedItem = "A"
                 Ui.Press(m.BTN_CHK_Halloween)
                 Assert.Equal("No.007　moc_fild12 45, 300", m.LB_HWItem.Items(2))
+                Clipboard.SetText("-")
+                m.LB_HWItem.SelectedIndex = m.LB_HWItem.Items.Count - 1
+                Ui.DoubleClick(m.LB_HWItem)
+                Assert.Equal("-", Clipboard.GetText())
                 Dim marked = CType(GetType(MapMan).GetField("existingNumbers", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(m), HashSet(Of String))
                 Assert.Equal({"007"}, marked)
             End Sub)
@@ -195,7 +201,7 @@ Public Class MapTests
                 Dim m = Open(dir)
                 CAnalyze.My.MyProject.Forms.Form1.LChat.Text = dir & "game\Chat\Chat.txt"
                 Directory.CreateDirectory(dir & "game/memo")
-                Ui.WriteSjis(dir & "game/memo/x$$map02.txt", "10" & vbTab & "20" & vbTab & "道具屋" & vbCrLf & "30" & vbTab & "40" & vbTab & "宿" & vbCrLf)
+                Ui.WriteSjis(dir & "game/memo/x$$map02.txt", "10" & vbTab & "20" & vbTab & "道具屋" & vbCrLf & "50" & vbTab & "60" & vbCrLf & "30" & vbTab & "40" & vbTab & "宿" & vbCrLf)
                 Ui.Press(m.BTN_IMP)
                 Assert.Equal("size,500,500,1,1,dummy" & vbCrLf & "道具屋,10,20,1,5," & vbCrLf & "宿,30,40,1,5," & vbCrLf, Ui.ReadSjis(dir & "mapinfo/_map02.dat"))
                 m.TB_MName.Text = "map02"
@@ -218,6 +224,7 @@ Public Class MapTests
             Sub(dir)
                 Dim m = Open(dir)
                 Feed("Alice(map01) : 120, 85")
+                Assert.Empty(Ui.Dialogs(Sub() Ui.Press(m.TSMI_AddObject)))
                 m.LB_WhereList.SelectedIndex = 0
                 Ui.Press(m.TSMI_GetNaviText)
                 Assert.Equal("map01 120/85 Alice", Clipboard.GetText())
@@ -237,6 +244,8 @@ Public Class MapTests
                 Ui.Press(m.BTN_VD2)
                 Assert.Equal({before(0) + 10, before(1) - 1, before(2) - 1, before(3) + 10}, {w.Left, w.Top, w.Width, w.Height})
                 Assert.Equal("X:" & w.Left & vbCrLf & "Y:" & w.Top, m.LB_Pos.Text)
+                m.Width = 200
+                Assert.Equal(m.DGV.Columns("text").MinimumWidth, m.DGV.Columns("text").Width)
             End Sub)
     End Sub
 End Class
