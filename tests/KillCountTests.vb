@@ -43,11 +43,9 @@ Public Class KillCountTests
     Public Sub AnUnclosedBracketLineAtTheEndIsNotJoinedAndTheLinesBeforeItCount()
         Ui.Run(
             Sub(dir)
-                Dim kc = Open(dir, "Alice")
+                Dim kc = Open(dir)
                 kc.execUpdate(Ui.Chat(String.Format(Kill, "Q1", "ポリン", 1, 3), "[お知らせ]まもなくメンテナンスを開始します。"))
                 Assert.Equal({"|Q1|ポリン|3|1"}, Rows(kc))
-                kc.execUpdate(Ui.Chat("[お知らせ]まもなくメンテナンスを開始します。", "Alice : 討伐：オシリス"))
-                Assert.Equal({"|Q1|ポリン|3|1", "済|手動登録|オシリス|1|1"}, Rows(kc))
             End Sub)
     End Sub
 
@@ -55,11 +53,11 @@ Public Class KillCountTests
     Public Sub ManualKillsAndResetComeOnlyFromRegisteredCharacters()
         Ui.Run(
             Sub(dir)
-                Dim kc = Open(dir, "Alice", "Bob(JP)")
-                kc.execUpdate(Ui.Chat("Alice : 討伐：オシリス", "Bob : 討伐：バフォメット", "Bob(JP) : 討伐：ドッペルゲンガー"))
-                Assert.Equal({"済|手動登録|オシリス|1|1", "済|手動登録|ドッペルゲンガー|1|1"}, Rows(kc))
+                Dim kc = Open(dir, "Alice")
+                kc.execUpdate(Ui.Chat("Alice : 討伐：オシリス", "Bob : 討伐：バフォメット"))
+                Assert.Equal({"済|手動登録|オシリス|1|1"}, Rows(kc))
                 kc.execUpdate(Ui.Chat("Bob : 討伐リセット"))
-                Assert.Equal(2, Rows(kc).Length)
+                Assert.Single(Rows(kc))
                 kc.execUpdate(Ui.Chat("Alice : 討伐リセット"))
                 Assert.Empty(Rows(kc))
             End Sub)

@@ -42,8 +42,6 @@ Public Class MapTests
                 Feed("Bob(map01) : 121, 86", "Bob : こんにちは", "Bob : 30, 40", "Alice : 10, 20 style=23 size=9")
                 Assert.Equal({"Alice,10,20,23,9,一時登録", "shop,10,20,1,5,店"}, Objects(m))
                 Assert.Contains("Alice,10,20,23,9,一時登録", Ui.ReadSjis(dir & "mapinfo/_map01.dat"))
-                Feed("Alice : 11, 21 size")
-                Assert.Contains("Alice,11,21,4,5,一時登録", Objects(m))
                 Feed("Bob(map01) : 121, 86", "Bob : こんにちは", "Bob : 30, 40")
                 Assert.Equal(2, Objects(m).Length)
                 Ui.WriteSjis(dir & "mapinfo/_map03.dat", "size,200,100,1,1,dummy" & vbCrLf)

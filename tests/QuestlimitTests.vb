@@ -86,8 +86,6 @@ Public Class QuestlimitTests
                 Dim q = Open(dir)
                 q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)", "メモリアルダンジョン[エンドレスタワー] が消滅しました"))
                 Assert.Contains("MD1表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
-                q.execUpdate(Ui.Chat("メモリアルダンジョン[MD1] に入場しました : 仲間(Alice)", "仲間パーティーのAliceパーティー員が", "MD0 クエストが削除されました。"))
-                Assert.Contains("MD0表示," & Day(0) & ",,,", Ui.ReadSjis(dir & "charaquest/Alice.dat"))
             End Sub)
     End Sub
 

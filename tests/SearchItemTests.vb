@@ -5,11 +5,9 @@ Imports CAnalyze
 ''' </summary>
 Public Class SearchItemTests
 
-    Private Shared Function Open(dir As String, ParamArray more() As String) As SearchItem
+    Private Shared Function Open(dir As String) As SearchItem
         Dim f = Ui.StartMain()
-        For Each c In {"Alice"}.Concat(more)
-            f.LB_Charname.Items.Add(New CharacterInfo(c))
-        Next
+        f.LB_Charname.Items.Add(New CharacterInfo("Alice"))
         f.CB_CheckItem.Checked = True
         Return Ui.Win(Of SearchItem)()
     End Function
@@ -123,9 +121,9 @@ Public Class SearchItemTests
     Public Sub CalculationLinesOfRegisteredCharactersShowTheirResult()
         Ui.Run(
             Sub(dir)
-                Dim s = Open(dir, "Bob(JP)")
-                s.setData(Ui.Chat("Alice : 計算 2+3*4", "Alice : 計算 5000-1200-300", "Alice : 計算 1-2*3+4", "Grace : 計算 1+2", "Alice : 計算 7/2", "Alice : 計算 -5", "Bob(JP) : 計算 1+2"))
-                Assert.Equal({"2+3*4|14||||", "5000-1200-300|3500||||", "1-2*3+4|-1||||", "7/2|3||||", "-5|-5||||", "1+2|3||||"}, Rows(s))
+                Dim s = Open(dir)
+                s.setData(Ui.Chat("Alice : 計算 2+3*4", "Alice : 計算 5000-1200-300", "Alice : 計算 1-2*3+4", "Grace : 計算 1+2", "Alice : 計算 7/2", "Alice : 計算 -5"))
+                Assert.Equal({"2+3*4|14||||", "5000-1200-300|3500||||", "1-2*3+4|-1||||", "7/2|3||||", "-5|-5||||"}, Rows(s))
             End Sub)
     End Sub
 

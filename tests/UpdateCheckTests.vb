@@ -82,8 +82,8 @@ Public Class UpdateCheckTests
     Public Sub WithoutAServerTheCheckFailsAndTheButtonComesBack()
         Ui.Run(
             Sub(dir)
+                Ui.Serve(dir & "server", Sub(url) Return)
                 Dim f = Ui.StartMain()
-                Ui.Serve(dir & "server", Sub(url) Assert.Equal({"更新失敗。"}, Check(f)))
                 Assert.Equal({"更新失敗。"}, Check(f))
             End Sub)
     End Sub
