@@ -792,7 +792,7 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BTN_VerCheck.Click
+    Private Sub BTN_VerCheck_Click(sender As Object, e As EventArgs) Handles BTN_VerCheck.Click
         ' Stays disabled until the update chain in Readbuf_TextChanged ends: no newer suffix list,
         ' suffix list merged, or "#err".
         BTN_VerCheck.Enabled = False
@@ -967,7 +967,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles BTN_CAuto.Click
+    Private Sub BTN_CAuto_Click(sender As Object, e As EventArgs) Handles BTN_CAuto.Click
         searchCharname()
     End Sub
 
@@ -1015,11 +1015,11 @@ Public Class Form1
         saveBText()
     End Sub
 
-    Private Sub Button2_Click_2(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         TB_Calc.Text = cal.CalcString(TB_Calc.Text)
     End Sub
 
-    Private Sub PB1_Click(sender As Object, e As EventArgs) Handles PB1.DoubleClick
+    Private Sub PB1_DoubleClick(sender As Object, e As EventArgs) Handles PB1.DoubleClick
         CheckBox1.Visible = Not CheckBox1.Visible
     End Sub
 

@@ -1292,7 +1292,7 @@ Public Class Form1
     End Function
 
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles BTN_VerCheck.Click
+    Private Sub BTN_VerCheck_Click(sender As Object, e As EventArgs) Handles BTN_VerCheck.Click
         Me.BTN_VerCheck.Enabled = False
         updateResult = 0
         GetHtml("http://canalyze-updates.example/RO/canalyze/appver.txt")
@@ -1546,7 +1546,7 @@ Public Class Form1
         saveUserName()
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles BTN_CAuto.Click
+    Private Sub BTN_CAuto_Click(sender As Object, e As EventArgs) Handles BTN_CAuto.Click
         Call SearchCharname()
         Call saveUserName()
         Me.wQuest.UpdateCharalist()
@@ -1622,11 +1622,11 @@ Public Class Form1
         saveBText()
     End Sub
 
-    Private Sub Button2_Click_2(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         TB_Calc.Text = cal.CalcString(TB_Calc.Text)
     End Sub
 
-    Private Sub PB1_Click(sender As Object, e As EventArgs) Handles PB1.DoubleClick
+    Private Sub PB1_DoubleClick(sender As Object, e As EventArgs) Handles PB1.DoubleClick
         Dim d As Boolean
         d = CheckBox1.Visible
         CheckBox1.Visible = Not d
@@ -1731,7 +1731,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub ListBox1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles LB_Charname.DoubleClick
+    Private Sub LB_Charname_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles LB_Charname.DoubleClick
         If LB_Charname.SelectedItem IsNot Nothing Then
             Dim selectedCharInfo As CharacterInfo = CType(LB_Charname.SelectedItem, CharacterInfo)
             Dim charName As String = selectedCharInfo.CharacterName

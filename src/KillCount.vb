@@ -336,7 +336,7 @@ Public Class KillCount
         LB_Count.Columns(1).Width = LB_Count.Width - 245
     End Sub
 
-    Private Sub ListView1_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles LB_Count.ColumnClick
+    Private Sub LB_Count_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles LB_Count.ColumnClick
         Me.LB_Count.ListViewItemSorter = New ListViewItemComparer(e.Column)
     End Sub
     Private Sub ManualMVPcount()

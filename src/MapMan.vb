@@ -506,7 +506,7 @@ ENDLINE:
         frm.Dispose()
     End Sub
 
-    Public Sub RowDubbleclick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellDoubleClick
+    Public Sub DGV_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGV.CellDoubleClick
         If e.RowIndex < 0 Then Return
 
         Dim row As DataGridViewRow = DGV.Rows(e.RowIndex)
@@ -573,7 +573,7 @@ ENDLINE:
 
     End Sub
 
-    Private Sub ListBox1_DrawItem(sender As Object, e As DrawItemEventArgs) Handles LB_HWItem.DrawItem
+    Private Sub LB_HWItem_DrawItem(sender As Object, e As DrawItemEventArgs) Handles LB_HWItem.DrawItem
         If e.Index >= 0 Then
             Dim itemText As String = LB_HWItem.Items(e.Index).ToString()
             ' Lines shorter than six characters are not painted.

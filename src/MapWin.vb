@@ -469,14 +469,14 @@ Public Class MapWin
         Me.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub MapWin_MouseDown(sender As Object, e As MouseEventArgs) Handles MapArea.MouseDown
+    Private Sub MapArea_MouseDown(sender As Object, e As MouseEventArgs) Handles MapArea.MouseDown
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
             CulcMapsize()
         End If
     End Sub
 
-    Private Sub Me_MouseMove(sender As Object, e As MouseEventArgs) Handles MapArea.MouseMove
+    Private Sub MapArea_MouseMove(sender As Object, e As MouseEventArgs) Handles MapArea.MouseMove
         If par IsNot Nothing Then
             If par.RB2.Checked Then
                 If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then

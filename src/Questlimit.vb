@@ -703,7 +703,7 @@ Public Class Questlimit
     End Sub
 
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BTN_DelQuest.Click
+    Private Sub BTN_DelQuest_Click(sender As Object, e As EventArgs) Handles BTN_DelQuest.Click
         If QuestList.SelectedRows.Count = 1 Then
             Dim tM As New TMsgBox("選択行を削除します。よろしいですか？", MsgBoxStyle.OkCancel)
             Dim tgtrow As Object

@@ -32,7 +32,7 @@ Public Class SearchItem
         Return DateTime.Compare(dt, lastUpdate) > 0
     End Function
 
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub SearchItem_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Form1.MeOpt.SetRow("IC_X", Me.Location.X.ToString, "")
         Form1.MeOpt.SetRow("IC_Y", Me.Location.Y.ToString, "")
         Form1.MeOpt.SetRow("IC_W", Me.Width.ToString, "")
@@ -189,7 +189,7 @@ Public Class SearchItem
         Next
     End Sub
 
-    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellContentClick
+    Private Sub DG_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellContentClick
         Dim url As String
 
         ' Header clicks arrive with RowIndex -1. A row opens a page only when its name is known to

@@ -34,7 +34,7 @@ Public Class SearchItem
     ''' <summary>
     ''' Saves the window position and size so the next load can restore them.
     ''' </summary>
-    Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub SearchItem_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Form1.MeOpt.SetRow("IC_X", Me.Location.X.ToString, "")
         Form1.MeOpt.SetRow("IC_Y", Me.Location.Y.ToString, "")
         Form1.MeOpt.SetRow("IC_W", Me.Width.ToString, "")
@@ -186,7 +186,7 @@ Public Class SearchItem
         Next
     End Sub
 
-    Private Sub DataGridView1_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellContentClick
+    Private Sub DG_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG.CellContentClick
         If e.RowIndex <> -1 Then
             Dim id As String = DG.Item(1, e.RowIndex).Value.ToString
             id = Form1.RoItems.GetIdbyName(id)

@@ -46,7 +46,7 @@ Public Class TAcPanel
     End Property
 
 #Region " Form Events "
-    Private Sub UserControl2_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub TAcPanel_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Zero means no expanded height was set. An open panel keeps its initial size (148 by
         ' default); a closed one falls back to 100, since its current height is only the title.
         If BodyHeight = 0 Then
