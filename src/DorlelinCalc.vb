@@ -8,7 +8,7 @@ Public Class DorlelinCalc
     Private nstack As New Stack
     Private ostack As New Stack
 
-    Dim nCalk As DorlelinCalc
+    Dim nCalc As DorlelinCalc
 
     Public Function CalcString(s As String) As String
 
@@ -45,9 +45,9 @@ Public Class DorlelinCalc
                 ' pending number k. For "(2+3)*4" at i=0, the slice is "2+3", so i becomes 4 and
                 ' then 5, which is the "*".
                 Case "("
-                    nCalk = New DorlelinCalc
+                    nCalc = New DorlelinCalc
                     slice = GetMatchEnd(s, i)
-                    k = nCalk.CalcString(GetMatchEnd(s, i))
+                    k = nCalc.CalcString(GetMatchEnd(s, i))
                     i += slice.Length + 1
             End Select
             i += 1

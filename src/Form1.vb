@@ -1225,7 +1225,7 @@ Public Class Form1
     ''' group of a registered owner, or "A" otherwise, then "_", the tag, tgt and ".txt". An
     ''' existing file is overwritten.
     ''' </summary>
-    Public Sub LoggingHarrowin(tgt As String, mode As Integer, otxt As String, oName As String)
+    Public Sub LoggingHalloween(tgt As String, mode As Integer, otxt As String, oName As String)
         Dim wFpass = sFpass & "mapinfo\halloween\"
         Dim cl As String
 

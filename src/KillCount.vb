@@ -405,7 +405,7 @@ Public Class KillCount
             sw.Write(img)
             sw.Close()
         End If
-        Hashtable_Extend.Load(ReservedQuest, path + "reservedquest.dat")
+        hashtable_extend.Load(ReservedQuest, path + "reservedquest.dat")
     End Sub
     Private Sub BTN_tgtSearch_Click(sender As Object, e As EventArgs) Handles BTN_tgtSearch.Click
         Dim flg As Integer = -1

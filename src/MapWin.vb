@@ -295,14 +295,14 @@ Public Class MapWin
                             If m2.Success Then
                                 t = "ジャッキーベア No." + m2.Groups(1).ToString
                                 pos = "map:" + mapn + " x:" + xw.ToString + " y:" + yw.ToString
-                                Form1.LoggingHarrowin(m2.Groups(1).ToString, 1, pos, s(0))
+                                Form1.LoggingHalloween(m2.Groups(1).ToString, 1, pos, s(0))
                             End If
 
                             m2 = rHrantan.Match(b)
                             If m2.Success Then
                                 t = "ランタン No." + m2.Groups(1).ToString
                                 pos = "map:" + mapn + " x:" + xw.ToString + " y:" + yw.ToString
-                                Form1.LoggingHarrowin(m2.Groups(1).ToString, 0, pos, s(0))
+                                Form1.LoggingHalloween(m2.Groups(1).ToString, 0, pos, s(0))
                             End If
                         End If
                         bf = False
@@ -457,7 +457,7 @@ Public Class MapWin
     Private Sub MapBorder_MouseDown(sender As Object, e As MouseEventArgs) Handles Me.MouseDown
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
-            CulcMapsize()
+            CalcMapsize()
         End If
 
         If MapArea.Visible = False Then
@@ -472,7 +472,7 @@ Public Class MapWin
     Private Sub MapArea_MouseDown(sender As Object, e As MouseEventArgs) Handles MapArea.MouseDown
         If (e.Button And System.Windows.Forms.MouseButtons.Left) = System.Windows.Forms.MouseButtons.Left Then
             mousePoint = New Point(e.X, e.Y)
-            CulcMapsize()
+            CalcMapsize()
         End If
     End Sub
 
@@ -552,7 +552,7 @@ Public Class MapWin
         End If
     End Sub
 
-    Private Sub CulcMapsize()
+    Private Sub CalcMapsize()
         If par IsNot Nothing Then
             If par.RB4.Checked Then
                 Dim w, h As Integer

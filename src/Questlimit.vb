@@ -537,7 +537,7 @@ Public Class Questlimit
                             End If
                         Case 1
                             'Check 次の火曜日
-                            Dim passtime As Double = (CDate(culcNextTuesday(tgttime.Date)) - Date.Today.Date).TotalDays
+                            Dim passtime As Double = (CDate(calcNextTuesday(tgttime.Date)) - Date.Today.Date).TotalDays
 
                             Dim tgtItem As Object = tgtrow(2)
                             Dim SplitedData As Object
@@ -583,7 +583,7 @@ Public Class Questlimit
         End If
     End Sub
 
-    Private Function culcNextTuesday(ByVal tgtday As DateTime)
+    Private Function calcNextTuesday(ByVal tgtday As DateTime)
         Dim week As Integer = CInt(tgtday.DayOfWeek)
         ' This gives the days to the next Tuesday, strictly after the given day. Sunday → +2,
         ' Monday → +1, Tuesday → +7, Saturday → +3.

@@ -20,7 +20,7 @@ Public Class SearchItem
     Dim rUname As New Regex("^.*?の", RegexOptions.IgnoreCase)
     Dim rRmv2 As Regex
     Dim rCut As Regex
-    Dim rCalk As Regex
+    Dim rCalc As Regex
     Dim dtt As DataTable
     Dim lastUpdate As DateTime
     Dim cal As New DorlelinCalc
@@ -122,7 +122,7 @@ Public Class SearchItem
 
         Me.Location = New Point(Form1.MeOpt.GetInt("IC_X"), Form1.MeOpt.GetInt("IC_Y"))
         Me.Width = Form1.MeOpt.GetInt("IC_W")
-        Me.Height = Form1.MeOpt.GetInt("IC_h")
+        Me.Height = Form1.MeOpt.GetInt("IC_H")
 
         ' Each BottomList entry becomes a regex alternative followed by a space. Entries are used
         ' as regex syntax, without escaping.
@@ -136,13 +136,13 @@ Public Class SearchItem
         For Each item As String In Form1.LB_Charname.Items
             str = str & Regex.Escape(item.ToString()) & "|"
         Next
-        ' With no character names, a fixed pattern still gives rCalk a value, so setData can
+        ' With no character names, a fixed pattern still gives rCalc a value, so setData can
         ' always call Match.
         If str <> "" Then
             str = "^(?:" + str.Substring(0, str.Length - 1) + ") : 計算 (.*)"
-            rCalk = New Regex(str, RegexOptions.Singleline)
+            rCalc = New Regex(str, RegexOptions.Singleline)
         Else
-            rCalk = New Regex("不可能一致 : 計算 (.*)", RegexOptions.Singleline)
+            rCalc = New Regex("不可能一致 : 計算 (.*)", RegexOptions.Singleline)
         End If
     End Sub
 
@@ -167,7 +167,7 @@ Public Class SearchItem
     ''' <summary>
     ''' Sums the subtotal column (index 6) over every row and skips empty or non-numeric cells.
     ''' </summary>
-    Private Sub culcAll()
+    Private Sub calcAll()
         Dim sum As Integer
         For Each r As DataGridViewRow In DG.Rows
             If IsNumeric(r.Cells(6).Value) Then
@@ -397,7 +397,7 @@ Public Class SearchItem
                         DG.Rows(DG.Rows.Count - 1).Cells(4).Value = (Single.Parse(cst) / Single.Parse(wgt)).ToString("######.0")
                     End If
                     DG.Rows(DG.Rows.Count - 1).Cells(5).Value = cnt
-                    ' An empty count or price leaves the subtotal blank, and culcAll then skips
+                    ' An empty count or price leaves the subtotal blank, and calcAll then skips
                     ' that row.
                     If IsNumeric(cst) And IsNumeric(cnt) Then
                         DG.Rows(DG.Rows.Count - 1).Cells(6).Value = CDbl(cnt) * CDbl(cst)
@@ -406,7 +406,7 @@ Public Class SearchItem
                 Else
                     ' A calculation line shows its expression in the name column and its result in
                     ' the price column, both as plain text.
-                    m = rCalk.Match(str)
+                    m = rCalc.Match(str)
                     If m.Success Then
                         iname = m.Groups(1).ToString
                         cst = cal.CalcString(iname)
@@ -421,7 +421,7 @@ Public Class SearchItem
 
             Loop
             sr.Close()
-            If DG.SelectedCells.Count = 1 Then If DG.SelectedCells(0).ColumnIndex <> 6 Then culcAll()
+            If DG.SelectedCells.Count = 1 Then If DG.SelectedCells(0).ColumnIndex <> 6 Then calcAll()
             SelectTotal.Text = 0
         End If
     End Sub

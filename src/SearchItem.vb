@@ -20,7 +20,7 @@ Public Class SearchItem
     Dim rUname As Regex = New Regex("^.*?の", RegexOptions.IgnoreCase)
     Dim rRmv2 As Regex
     Dim rCut As Regex
-    Dim rCalk As Regex
+    Dim rCalc As Regex
 
     Dim dtt As DataTable
     Dim lastUpdate As Date
@@ -121,7 +121,7 @@ Public Class SearchItem
 
         Me.Location = New Point(Form1.MeOpt.GetInt("IC_X"), Form1.MeOpt.GetInt("IC_Y"))
         Me.Width = Form1.MeOpt.GetInt("IC_W")
-        Me.Height = Form1.MeOpt.GetInt("IC_h")
+        Me.Height = Form1.MeOpt.GetInt("IC_H")
 
         Dim tmp As String = ""
         For Each l As String In Form1.BottomList.Items
@@ -140,11 +140,11 @@ Public Class SearchItem
 
         If tmp <> "" Then
             tmp = "^(?:" & tmp.Substring(0, tmp.Length - 1) & ") : 計算 (.*)"
-            rCalk = New Regex(tmp, RegexOptions.Singleline)
+            rCalc = New Regex(tmp, RegexOptions.Singleline)
         Else
-            ' This fallback keeps rCalk set, so setData can call Match even when no character
+            ' This fallback keeps rCalc set, so setData can call Match even when no character
             ' names are listed.
-            rCalk = New Regex("不可能一致 : 計算 (.*)", RegexOptions.Singleline)
+            rCalc = New Regex("不可能一致 : 計算 (.*)", RegexOptions.Singleline)
         End If
     End Sub
 
@@ -163,7 +163,7 @@ Public Class SearchItem
         End If
     End Sub
 
-    Private Sub culcAll()
+    Private Sub calcAll()
         Dim add As Integer = 0
         For Each dr As DataGridViewRow In DG.Rows
             ' Index 6 is the subtotal column. Non-numeric or empty cells are skipped.
@@ -478,7 +478,7 @@ Public Class SearchItem
                     Else
                         ' Lines that are not item pickups may still be a character's "計算" line.
                         ' The expression is evaluated and shown in the price column.
-                        m = rCalk.Match(next_chat)
+                        m = rCalc.Match(next_chat)
                         If m.Success Then
 
                             tmp3 = m.Groups(1).ToString
@@ -504,7 +504,7 @@ Public Class SearchItem
         ' the subtotal column.
         If DG.SelectedCells.Count = 1 Then
             If DG.SelectedCells(0).ColumnIndex <> 6 Then
-                culcAll()
+                calcAll()
             End If
         End If
 

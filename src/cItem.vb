@@ -390,7 +390,7 @@ Public Class cItem
     ''' <summary>
     ''' True only for an existing row with an empty OC10; an unknown id gives False.
     ''' </summary>
-    Public Function isNeedGetCoste(key As String) As Boolean
+    Public Function isNeedGetCost(key As String) As Boolean
         Dim row As DataRow
         row = MyBase.Rows.Find(key)
         If row IsNot Nothing Then

@@ -32,7 +32,7 @@ Public Class SearchItemTests
                 Assert.Equal("ゼロピー|3|1|3.0|5|15", got(2))
                 ' setData totals the rows while one cell is selected: Windows selects the first cell of
                 ' the rebuilt rows, Mono none, so the test takes the total as that step does.
-                GetType(SearchItem).GetMethod("culcAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, Nothing)
+                GetType(SearchItem).GetMethod("calcAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, Nothing)
                 Assert.Equal("108", s.Total.Text)
             End Sub)
     End Sub
