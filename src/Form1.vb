@@ -282,7 +282,7 @@ Public Class Form1
         Me.CB_Server.SelectedIndex = MeOpt.GetInt("SERVER_ID")
 
         Me.LChat.Text = MeOpt.GetString("T_PATH")
-        Me.CB_Rename.Checked = IIf(MeOpt.GetInt("LOG_RENAME") = 0, False, True)
+        Me.CB_Rename.Checked = (MeOpt.GetInt("LOG_RENAME") <> 0)
         Me.L_DataVer.Text = "アイテムリスト：Ver." & MeOpt.GetString("VER_ITEM") & vbCrLf &
             vbCrLf & "接尾語リスト：Ver." & MeOpt.GetString("VER_BOTTOM")
 
@@ -469,7 +469,7 @@ Public Class Form1
 
         Dim itemID = RoItems.GetIdbyName(Me.TB_cutText.Text)
         If itemID = "" Then itemID = "0"
-        MeOpt.SetRow("CUT_ITEMID", itemID.ToString)
+        MeOpt.SetRow("CUT_ITEMID", itemID)
 
         If CB_cut_save.Checked Then
             MeOpt.SetRow("CUT_SAVE", "1")
@@ -1122,9 +1122,9 @@ Public Class Form1
 
         bflg = False
         Try
-            For i = CType(IIf(d, sPos + 1, sPos - 1), Integer) To _
-                CType(IIf(d, Me.ItemList.Rows.Count - 2, 0), Integer) Step _
-                CType(IIf(d, 1, -1), Integer)
+            For i = If(d, sPos + 1, sPos - 1) To _
+                If(d, Me.ItemList.Rows.Count - 2, 0) Step _
+                If(d, 1, -1)
 
                 If System.Text.RegularExpressions.Regex.IsMatch(
                     Me.ItemList.Rows(i).Cells(iCol).Value.ToString,
@@ -1338,7 +1338,7 @@ Public Class Form1
             Dim m As Text.RegularExpressions.Match
             m = Me.rVer.Match(Me.Readbuf.Text)
             serverVer = Integer.Parse(m.Groups(1).Value)
-            If Integer.Parse(MeOpt.GetInt("VER_ITEM")) < serverVer Then
+            If MeOpt.GetInt("VER_ITEM") < serverVer Then
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/itemlist.txt")
             Else
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/ver_bottom.txt")
@@ -1347,7 +1347,7 @@ Public Class Form1
             Dim m As Text.RegularExpressions.Match
             m = Me.rVer.Match(Me.Readbuf.Text)
             serverVer = Integer.Parse(m.Groups(1).Value)
-            If Integer.Parse(MeOpt.GetInt("VER_BOTTOM")) < serverVer Then
+            If MeOpt.GetInt("VER_BOTTOM") < serverVer Then
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/btext.txt")
             Else
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/questlist_ver.txt")
@@ -1356,7 +1356,7 @@ Public Class Form1
             Dim m As Text.RegularExpressions.Match
             m = Me.rVer.Match(Me.Readbuf.Text)
             serverVer = Integer.Parse(m.Groups(1).Value)
-            If Integer.Parse(MeOpt.GetInt("VER_QUESTLIST")) < serverVer Then
+            If MeOpt.GetInt("VER_QUESTLIST") < serverVer Then
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/questlist.txt")
             Else
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/mvplist_ver.txt")
@@ -1365,7 +1365,7 @@ Public Class Form1
             Dim m As Text.RegularExpressions.Match
             m = Me.rVer.Match(Me.Readbuf.Text)
             serverVer = Integer.Parse(m.Groups(1).Value)
-            If Integer.Parse(MeOpt.GetInt("VER_MVPLIST")) < serverVer Then
+            If MeOpt.GetInt("VER_MVPLIST") < serverVer Then
                 Call GetHtml("http://canalyze-updates.example/RO/canalyze/mvplist.txt")
             Else
                 ' This is the end of the chain. updateResult is 1 only if a list was replaced
@@ -1419,7 +1419,7 @@ Public Class Form1
                 System.Text.Encoding.GetEncoding("shift_jis"))
             For Each bstr As String In Me.BottomList.Items
                 If bstr = " " Then Continue For
-                tw.Write(bstr.ToString & vbCrLf)
+                tw.Write(bstr & vbCrLf)
             Next
             tw.Close()
 
@@ -1495,7 +1495,7 @@ Public Class Form1
     Private Sub TB_cutText_TextChanged(sender As Object, e As EventArgs) Handles TB_cutText.TextChanged
         Dim itemID = RoItems.GetIdbyName(Me.TB_cutText.Text)
         If itemID = "" Then itemID = "0"
-        MeOpt.SetRow("CUT_ITEMID", itemID.ToString)
+        MeOpt.SetRow("CUT_ITEMID", itemID)
     End Sub
 
     Private Sub ItemList_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles ItemList.CellContentClick

@@ -375,9 +375,9 @@ Public Class ItemMan
         ' pattern is an unanchored regex and hits any name that contains a match.
         For i As Integer = 0 To TDGV1.RowCount - 2
             If System.Text.RegularExpressions.Regex.IsMatch(TDGV1.Rows(i).Cells(1).Value, TB_TargetItem.Text) Then
-                TDGV1.Rows(i).Cells("weight").Value = IIf(TB_F_Weight.Text <> "", TB_F_Weight.Text, "")
-                TDGV1.Rows(i).Cells("sale").Value = IIf(TB_F_VAL.Text <> "", TB_F_VAL.Text, "")
-                TDGV1.Rows(i).Cells("OC10").Value = IIf(TB_F_OCVAL.Text <> "", TB_F_OCVAL.Text, "")
+                TDGV1.Rows(i).Cells("weight").Value = TB_F_Weight.Text
+                TDGV1.Rows(i).Cells("sale").Value = TB_F_VAL.Text
+                TDGV1.Rows(i).Cells("OC10").Value = TB_F_OCVAL.Text
             End If
         Next
     End Sub

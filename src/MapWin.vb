@@ -143,8 +143,8 @@ Public Class MapWin
         p.Image = New Bitmap(p.Width, p.Height)
         Dim t As Integer = Math.Floor((type / 10))
         Dim fg As Graphics = Graphics.FromImage(p.Image)
-        Dim cp As New Pen(convertColor(Single.Parse(type Mod 10)), 2.0)
-        Dim cb As New SolidBrush(convertColor(Single.Parse(type Mod 10)))
+        Dim cp As New Pen(convertColor(type Mod 10), 2.0)
+        Dim cb As New SolidBrush(convertColor(type Mod 10))
 
         Select Case t
             Case 1

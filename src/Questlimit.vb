@@ -676,7 +676,7 @@ Public Class Questlimit
             Else
                 wQuestinfo.TB_Gameid.Text = tgtrow
                 wQuestinfo.TB_Showname.Text = QuestList.SelectedRows(0).Cells(3).Value
-                wQuestinfo.Num_DayInterval.Value = MotherList.GetInterval(tgtrow).ToString
+                wQuestinfo.Num_DayInterval.Value = MotherList.GetInterval(tgtrow)
                 If MotherList.GetQType(tgtrow) = "0" Then
                     wQuestinfo.RB_Day.Checked = True
                 Else

@@ -125,7 +125,7 @@ Public Class SearchItem
 
         Dim tmp As String = ""
         For Each l As String In Form1.BottomList.Items
-            tmp = tmp & l.ToString & " |"
+            tmp = tmp & l & " |"
         Next
         ' Entries from BottomList go in as regex syntax, not literal text, each followed by a
         ' space.
@@ -434,7 +434,7 @@ Public Class SearchItem
                             tmp = rRmv2.Replace(tmp, "")
                             tmp = tmp.Trim(" "c)
 
-                            sp_txt = tmp.ToString.Split(" "c)
+                            sp_txt = tmp.Split(" "c)
 
                             If sp_txt.Last.StartsWith("[") Then
                                 tmp3 = sp_txt(sp_txt.Length - 2) + " " + sp_txt.Last

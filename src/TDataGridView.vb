@@ -69,7 +69,7 @@ Public Class TDataGridView
             If c.ReadOnly = False Then
                 ' Read-only cells and the EnemyName column keep their values. Every other selected
                 ' cell takes the field with its own column index.
-                If c.OwningColumn.Name.ToString <> "EnemyName" Then
+                If c.OwningColumn.Name <> "EnemyName" Then
                     c.Value = copy(c.ColumnIndex)
                 End If
             End If

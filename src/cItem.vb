@@ -170,7 +170,7 @@ Public Class cItem
                     sarray = s.Split(",")
                     If sarray.Length >= 2 Then
                         Dim c As DataRow
-                        c = MyBase.Rows.Find(sarray.GetValue(0).ToString.Trim)
+                        c = MyBase.Rows.Find(sarray(0).Trim)
                         If c IsNot Nothing Then
                             If (c("cost").ToString = "") And (c("sale").ToString <> "") Then
                                 ' Rebuild a missing cost from sale, so sale "50" gives cost "100".
@@ -179,7 +179,7 @@ Public Class cItem
                             End If
                             ' Fields are taken by position, so this depends on the constructor's
                             ' column order: name, cost, weight, then text at index 6.
-                            s = sarray.GetValue(0).ToString.Trim.ToString & "," &
+                            s = sarray(0).Trim & "," &
                                 c(1).ToString & "," &
                                 c(2).ToString & "," &
                                 c(3).ToString & "," &

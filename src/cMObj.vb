@@ -140,11 +140,11 @@ Public Class cMObj
                     sarray = s.Split(",")
                     If sarray.Length >= 2 Then
                         Dim c As DataRow
-                        c = MyBase.Rows.Find(sarray.GetValue(0).ToString.Trim)
+                        c = MyBase.Rows.Find(sarray(0).Trim)
                         If c IsNot Nothing Then
                             ' Fields are written by position as x, y, type, size, text. isShown is
                             ' not saved and no trailing comma is added.
-                            s = sarray.GetValue(0).ToString.Trim.ToString & "," &
+                            s = sarray(0).Trim & "," &
                                 c(1).ToString & "," &
                                 c(2).ToString & "," &
                                 c(3).ToString & "," &

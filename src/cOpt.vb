@@ -97,11 +97,11 @@ Public Class cOpt
                     ' The key is the text before the first =, so a value may itself contain =.
                     If sarray.Length >= 2 Then
                         Dim c As DataRow
-                        c = MyBase.Rows.Find(sarray.GetValue(0).ToString.Trim)
+                        c = MyBase.Rows.Find(sarray(0).Trim)
                         If c IsNot Nothing Then
                             ' Known keys are written as "key = value"; other lines keep their text
                             ' and blank lines are dropped.
-                            s = sarray.GetValue(0).ToString.Trim.ToString & " = " &
+                            s = sarray(0).Trim & " = " &
                                 c(1).ToString
                         End If
                     End If

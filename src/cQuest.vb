@@ -114,11 +114,11 @@ Public Class cCharaQuest
                     ' The key is trimmed for the lookup and written back trimmed, while the other
                     ' fields come from the table. Lines with a single field or no matching row are
                     ' copied unchanged. Table rows absent from the file are not added.
-                    r = Rows.Find(sp.GetValue(0).ToString.Trim)
+                    r = Rows.Find(sp(0).Trim)
                     If r IsNot Nothing Then
                         ' Column 3 (sortkey) is never saved. The line is name,date,state,fav with
                         ' a trailing comma, the field order LoadOpt reads back.
-                        sbuf = sp.GetValue(0).ToString.Trim.ToString & "," & r(1).ToString & "," & r(2).ToString & "," & r(4).ToString & ","
+                        sbuf = sp(0).Trim & "," & r(1).ToString & "," & r(2).ToString & "," & r(4).ToString & ","
                     End If
                 End If
                 dt += sbuf & vbCrLf
@@ -298,7 +298,7 @@ Public Class cQuest
             r("gamename") = gname
             ' Any value other than "0" stores enabled, including an empty field that comes from
             ' the LoadOpt padding.
-            r("enable") = IIf(enable <> "0", True, False)
+            r("enable") = (enable <> "0")
             Rows.Add(r)
         End If
     End Sub
@@ -314,7 +314,7 @@ Public Class cQuest
             r("interval") = interval
             r("text") = text
             r("gamename") = gname
-            r("enable") = IIf(enable <> "0", True, False)
+            r("enable") = (enable <> "0")
             Columns("name").ReadOnly = True
         Else
             r = NewRow()
@@ -323,7 +323,7 @@ Public Class cQuest
             r("interval") = interval
             r("text") = text
             r("gamename") = gname
-            r("enable") = IIf(enable <> "0", True, False)
+            r("enable") = (enable <> "0")
             Rows.Add(r)
         End If
     End Sub
@@ -358,7 +358,7 @@ Public Class cQuest
 
                     ' The trimmed key must match a table row exactly for the line to be
                     ' regenerated from the table.
-                    r = Rows.Find(sp.GetValue(0).ToString.Trim)
+                    r = Rows.Find(sp(0).Trim)
                     If r IsNot Nothing Then
                         ' IIf gives 1 or 0, which becomes True or False in sta. VB treats True as
                         ' -1, so -sta is 1 for enabled and 0 for disabled, and those digits are
@@ -366,7 +366,7 @@ Public Class cQuest
                         Dim sta As Boolean = IIf(r.Item(5), 1, 0)   'Trueなら1
                         ' The line is name,type,interval,gamename,text,enable with a trailing
                         ' comma, the order LoadOpt reads.
-                        sbuf = sp.GetValue(0).ToString.Trim.ToString & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & "," & r(4).ToString & "," & -sta & ","
+                        sbuf = sp(0).Trim & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & "," & r(4).ToString & "," & -sta & ","
                     End If
                 End If
                 dt += sbuf & vbCrLf
@@ -665,11 +665,11 @@ Public Class cQuestlimit
                 sp = sbuf.Split(",")
                 If sp.Length >= 2 Then
 
-                    r = Rows.Find(sp.GetValue(0).ToString.Trim)
+                    r = Rows.Find(sp(0).Trim)
                     If r IsNot Nothing Then
                         ' The line is name,quest,interval,text with a trailing comma, in the order
                         ' LoadOpt reads.
-                        sbuf = sp.GetValue(0).ToString.Trim.ToString & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & ","
+                        sbuf = sp(0).Trim & "," & r(1).ToString & "," & r(2).ToString & "," & r(3).ToString & ","
                     End If
                 End If
                 dt += sbuf & vbCrLf

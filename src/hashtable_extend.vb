@@ -50,7 +50,7 @@ Module hashtable_extend
                 Dim variable As String() = line.Split(New Char() {"="c}, 2)
                 If variable.Length = 2 Then
                     ' A key that appears twice takes its last value.
-                    ht(variable(0).ToString().Trim) = variable(1).ToString().Trim
+                    ht(variable(0).Trim) = variable(1).Trim
                 End If
             End If
         End While
