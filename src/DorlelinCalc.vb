@@ -47,7 +47,7 @@ Public Class DorlelinCalc
                 Case "("
                     nCalc = New DorlelinCalc
                     slice = GetMatchEnd(s, i)
-                    k = nCalc.CalcString(GetMatchEnd(s, i))
+                    k = nCalc.CalcString(slice)
                     i += slice.Length + 1
             End Select
             i += 1

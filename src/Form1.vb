@@ -73,11 +73,7 @@ Public Class Form1
     End Sub
 
     Public Sub LoadCtarget()
-        Dim sjis As System.Text.Encoding =
-            System.Text.Encoding.GetEncoding("shift_jis")
-        Dim UniCode As System.Text.Encoding = System.Text.Encoding.Unicode
         Dim data As String
-        Dim wBin() As Byte
 
         ' The list is cleared only when the file exists. Empty lines are skipped.
         If IO.File.Exists(sFpass & "counttgt.dat") Then
@@ -141,7 +137,6 @@ Public Class Form1
     End Sub
 
     Public Sub loadBText()
-        Dim result(10) As String
         Dim cReader As IO.StreamReader
         Dim data As String
         Dim sjis As System.Text.Encoding =
@@ -191,7 +186,6 @@ Public Class Form1
     End Sub
 
     Public Sub loadUserName()
-        Dim result(10) As String
         Dim cReader As IO.StreamReader
         Dim data As String
         Dim sjis As System.Text.Encoding =
@@ -1311,7 +1305,6 @@ Public Class Form1
         If Me.Readbuf.Text.StartsWith("#appver") Then
             Dim m As Text.RegularExpressions.Match
             m = Me.rVer.Match(Me.Readbuf.Text)
-            serverVer = Integer.Parse(m.Groups(1).Value)
 
             Dim verInfo As FileVersionInfo _
                 = FileVersionInfo.GetVersionInfo _
@@ -1627,9 +1620,7 @@ Public Class Form1
     End Sub
 
     Private Sub PB1_DoubleClick(sender As Object, e As EventArgs) Handles PB1.DoubleClick
-        Dim d As Boolean
-        d = CheckBox1.Visible
-        CheckBox1.Visible = Not d
+        CheckBox1.Visible = Not CheckBox1.Visible
 
     End Sub
 

@@ -425,10 +425,8 @@ Public Class ItemMan
                 End While
                 TB_Roween.Text = result
             Catch ttc As TaskCanceledException
-                Dim te As TaskCanceledException = ttc
-                Dim e As Exception = te
                 result = vbCr & "タイムアウト!" & Date.Now.ToString("yyyy/MM/dd HH:mm:ss.fff")
-                result = result + vbCrLf & "例外メッセージ: {" & e.Message & "}"
+                result = result + vbCrLf & "例外メッセージ: {" & ttc.Message & "}"
 
                 TB_Roween.Text = result
             Catch ufe As UriFormatException

@@ -34,7 +34,6 @@ Public Class KillCount
         LB_Count.Items.Clear()
     End Sub
     Private Sub KillCount_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim fullpath As String = Directory.GetCurrentDirectory() + "\"
         Me.Location = New Point(Form1.MeOpt.GetInt("KCW_X"), Form1.MeOpt.GetInt("KCW_Y"))
         Me.Width = Form1.MeOpt.GetInt("KCW_W")
         Me.Height = Form1.MeOpt.GetInt("KCW_H")
@@ -355,7 +354,6 @@ Public Class KillCount
 
 
     Private Sub Logging_Click(sender As Object, e As EventArgs) Handles BTN_Logging.Click
-        Dim itmcnt = LB_Count.Items.Count
         ' Every completed row is saved on each click, regardless of the radio-button filter, so
         ' clicking again counts again.
         For Each li As ListViewItem In LB_Count.Items

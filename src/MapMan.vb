@@ -384,7 +384,6 @@ ENDLINE:
             t.Dispose()
             Exit Sub
         End If
-        spath = System.IO.Directory.GetCurrentDirectory() + "\mapinfo"
         spath = pm.Groups(1).ToString + "savedata\OptionInfo.lua"
         Dim sr As New StreamReader(spath, Encoding.GetEncoding("shift_jis"))
         While sr.Peek() <> -1

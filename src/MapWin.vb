@@ -186,7 +186,6 @@ Public Class MapWin
     Private Function drawLine(v) As Object
         Dim g As Graphics = Graphics.FromImage(Me.BackgroundImage)
         Dim p As New Pen(Color.Red, 1)
-        Dim b As New SolidBrush(Color.Gray)
         Dim px, py As Integer
         Dim bsw As Boolean = True
 
@@ -203,7 +202,6 @@ Public Class MapWin
 
         g.Dispose()
         p.Dispose()
-        b.Dispose()
 
         If px > Me.Width And py < 0 Then
             bsw = False

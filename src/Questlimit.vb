@@ -93,7 +93,6 @@ Public Class Questlimit
         QuestList.Columns("text").Width = 80
         QuestList.Columns("text").HeaderText = "任意入力"
 
-        Dim boolColumn As New DataGridBoolColumn()
         QuestList.Columns("enable").Width = 30
         QuestList.Columns("enable").HeaderText = "有効"
         QuestList.Columns("enable").ToolTipText = "チェックを外すとこのアプリでのチェック対象から外します。" & vbCrLf & "テラーダンジョンの納品のように、一度に複数のクエストを表示すると煩雑になる場合に省略できるようにしています。"
@@ -136,7 +135,7 @@ Public Class Questlimit
             ResultState = 0
 
 
-            Dim cci As New StringReader(Form1.LChat.Text)
+            Dim cci As StringReader
 
             'キャラ名のセット
             If CB_QCharaList.SelectedItem = "" Then

@@ -272,8 +272,7 @@ Public Class SearchItem
                     tmp = Form1.RoItems.GetIdbyName(tmp)
                     If tmp = "" Then Exit Sub
                     tmp = Uri.EscapeDataString(tmp)
-                    Dim url As String = "http://rotool.gungho.jp/torihiki/index.php?item=" + tmp + "&world=" + Form1.CB_Server.SelectedIndex.ToString
-                    url = ("https://rotool.gungho.jp/item/" & tmp)
+                    Dim url As String = "https://rotool.gungho.jp/item/" & tmp
                     System.Diagnostics.Process.Start(url)
                 End If
             End If

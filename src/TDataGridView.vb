@@ -14,7 +14,6 @@ Public Class TDataGridView
 
         Dim colIdx As Integer = Me.CurrentCellAddress.X  'カレントセルが所属する列
         Dim rowIdx As Integer = Me.CurrentCellAddress.Y  '現在のセルのy座標
-        Dim sc As DataGridViewSelectedCellCollection = Me.SelectedCells   '選択されているすべてのセル
 
         'Delete
         If e.KeyCode = Keys.Delete Then

@@ -442,10 +442,9 @@ Readnext:
 
     End Function
     Public Function SaveNewOpt2(fname As String, v As String) As Boolean
-        Dim dt As String = "#itemlist=" + v + vbCrLf
+        Dim dt As String = vbCrLf
         Dim sbuf As String
         Dim r As DataRow
-        dt = vbCrLf
 
         'ユーザファイルの保存
         For Each r In Rows
@@ -530,7 +529,6 @@ Readnext:
         r = Rows.Find(key)
         ' A disabled row yields "", the same as a missing key.
         If r IsNot Nothing AndAlso Not r("enable") Then Return ""
-        r = Rows.Find(key)
         If r IsNot Nothing Then
             Return r("gamename").ToString
         End If
@@ -719,10 +717,9 @@ Readnext:
     End Function
 
     Public Function SaveNewOpt(fname As String) As Boolean
-        Dim dt As String = "#アイテムID, アイテム名,販売価格,重量,任意文字列" & vbCrLf
+        Dim dt As String = vbCrLf
         Dim sbuf As String
         Dim r As DataRow
-        dt = vbCrLf
 
         'ユーザファイルの保存
         For Each r In Rows
@@ -739,10 +736,9 @@ Readnext:
 
     End Function
     Public Function SaveNewOpt2(fname As String, v As String) As Boolean
-        Dim dt As String = "#itemlist=" + v + vbCrLf
+        Dim dt As String = vbCrLf
         Dim sbuf As String
         Dim r As DataRow
-        dt = vbCrLf
 
         'ユーザファイルの保存
         For Each r In Rows
