@@ -643,9 +643,8 @@ Public Class Questlimit
         wQuestinfo.CB_Editmode.Checked = False
         'モードセット：追加 
         wQuestinfo.parentct = Me
-        ' A result of 1 is DialogResult.OK. New rows are saved as enabled ("1") with empty free
-        ' text.
-        If wQuestinfo.ShowDialog() = 1 Then
+        ' New rows are saved as enabled ("1") with empty free text.
+        If wQuestinfo.ShowDialog() = DialogResult.OK Then
             If wQuestinfo.RB_Day.Checked = True Then
                 questtype = "0"
 
@@ -685,7 +684,7 @@ Public Class Questlimit
 
             wQuestinfo.CB_Editmode.Checked = True
             wQuestinfo.parentct = Me
-            If wQuestinfo.ShowDialog() = 1 Then
+            If wQuestinfo.ShowDialog() = DialogResult.OK Then
                 If wQuestinfo.RB_Day.Checked = True Then
                     questtype = "0"
 
