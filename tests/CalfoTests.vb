@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' 罠判定 (job 11): CALFO as Form1 opens it with traplist.txt, fed through Form1.Readbuf.
+''' 罠判定: CALFO as Form1 opens it with traplist.txt, fed through Form1.Readbuf.
 ''' </summary>
 Public Class CalfoTests
 

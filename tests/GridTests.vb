@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' The grids' keys (job 17), on the MVP table of 討伐確認 as Form1 opens it.
+''' The grids' keys, on the MVP table of 討伐確認 as Form1 opens it.
 ''' </summary>
 Public Class GridTests
 

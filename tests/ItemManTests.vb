@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' The item table (job 16): ItemMan as Form1 opens it in debug mode; the item site's pages come
+''' The item table: ItemMan as Form1 opens it in debug mode; the item site's pages come
 ''' from the stand-in server.
 ''' </summary>
 Public Class ItemManTests

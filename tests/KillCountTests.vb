@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' 討伐確認 (job 14): KillCount as Form1 opens it, fed through Form1.Readbuf.
+''' 討伐確認: KillCount as Form1 opens it, fed through Form1.Readbuf.
 ''' </summary>
 Public Class KillCountTests
 

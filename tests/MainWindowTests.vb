@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' Jobs 1 to 10 of the main window, each through Form1 as the program starts it.
+''' The main window: Form1 as the program starts it.
 ''' </summary>
 Public Class MainWindowTests
 

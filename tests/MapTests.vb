@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' 地図情報 (job 13): MapMan and the MapWin overlay as Form1 opens them, fed through Form1.Readbuf.
+''' 地図情報: MapMan and the MapWin overlay as Form1 opens them, fed through Form1.Readbuf.
 ''' </summary>
 Public Class MapTests
 

@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' クエスト待機状態 (job 15): Questlimit as Form1 opens it, fed through Form1.Readbuf.
+''' クエスト待機状態: Questlimit as Form1 opens it, fed through Form1.Readbuf.
 ''' </summary>
 Public Class QuestlimitTests
 

@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' アイテム価格 (job 12): SearchItem as Form1 opens it, fed through Form1.Readbuf.
+''' アイテム価格: SearchItem as Form1 opens it, fed through Form1.Readbuf.
 ''' </summary>
 Public Class SearchItemTests
 

@@ -1,7 +1,7 @@
 Imports CAnalyze
 
 ''' <summary>
-''' バージョン確認 (job 10) against the stand-in update server, reached as the process's proxy.
+''' バージョン確認 against the stand-in update server, reached as the process's proxy.
 ''' </summary>
 Public Class UpdateCheckTests
 
