@@ -51,6 +51,17 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub AnObjectNamedWithACommaIsSavedSoThatItsMapLoadsAgain()
+        Ui.Run(
+            Sub(dir)
+                Dim m = Open(dir)
+                Feed("Bob(map01) : 50, 60", "Alice : 70, 80")
+                Feed("Bob(map01) : 55, 65")
+                Assert.Equal({"70，,50,60,3,5,自動登録", "shop,10,20,1,5,店"}, Objects(m))
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub ObjectsGoToTheCurrentMapInALaterReadAndANewMapStartsEmpty()
         Ui.Run(
             Sub(dir)
@@ -199,12 +210,12 @@ Public Class MapTests
                 Dim m = Open(dir)
                 CAnalyze.My.MyProject.Forms.Form1.LChat.Text = dir & "game\Chat\Chat.txt"
                 Directory.CreateDirectory(dir & "game/memo")
-                Ui.WriteSjis(dir & "game/memo/x$$map02.txt", "10" & vbTab & "20" & vbTab & "道具屋" & vbCrLf & "50" & vbTab & "60" & vbCrLf & "30" & vbTab & "40" & vbTab & "宿" & vbCrLf)
+                Ui.WriteSjis(dir & "game/memo/x$$map02.txt", "10" & vbTab & "20" & vbTab & "道具屋" & vbCrLf & "50" & vbTab & "60" & vbCrLf & "30" & vbTab & "40" & vbTab & "宿,二階" & vbCrLf)
                 Ui.Press(m.BTN_IMP)
-                Assert.Equal("size,500,500,1,1,dummy" & vbCrLf & "道具屋,10,20,1,5," & vbCrLf & "宿,30,40,1,5," & vbCrLf, Ui.ReadSjis(dir & "mapinfo/_map02.dat"))
+                Assert.Equal("size,500,500,1,1,dummy" & vbCrLf & "道具屋,10,20,1,5," & vbCrLf & "宿，二階,30,40,1,5," & vbCrLf, Ui.ReadSjis(dir & "mapinfo/_map02.dat"))
                 m.TB_MName.Text = "map02"
                 Ui.Press(m.BTN_Load)
-                Assert.Equal({"宿,30,40,1,5,", "道具屋,10,20,1,5,"}, Objects(m))
+                Assert.Equal({"宿，二階,30,40,1,5,", "道具屋,10,20,1,5,"}, Objects(m))
 
                 Directory.CreateDirectory(dir & "game/savedata")
                 Ui.WriteSjis(dir & "game/savedata/OptionInfo.lua", String.Join(vbCrLf,
