@@ -1708,17 +1708,16 @@ Public Class Form1
     Public Sub CreateChatfile(txt As String)
         Dim targetfile As String = MeOpt.GetString("T_PATH") & "_"
         If Not IO.File.Exists(targetfile) Then
+            If IO.File.Exists(MeOpt.GetString("T_PATH")) Then
+                IO.File.AppendAllText(MeOpt.GetString("T_PATH"), txt & vbCrLf, System.Text.Encoding.GetEncoding("shift_jis"))
+                Exit Sub
+            End If
             Dim ctmp As New IO.StreamWriter(targetfile, False,
                 System.Text.Encoding.GetEncoding("shift_jis"))
             ctmp.Write(txt & vbCrLf)
             ctmp.Close()
 
-            If IO.File.Exists(MeOpt.GetString("T_PATH")) Then
-                IO.File.AppendAllText(MeOpt.GetString("T_PATH"), IO.File.ReadAllText(targetfile, System.Text.Encoding.GetEncoding("shift_jis")), System.Text.Encoding.GetEncoding("shift_jis"))
-                IO.File.Delete(targetfile)
-            Else
-                IO.File.Move(targetfile, MeOpt.GetString("T_PATH"))
-            End If
+            IO.File.Move(targetfile, MeOpt.GetString("T_PATH"))
         End If
     End Sub
 
