@@ -204,8 +204,8 @@ Public Class MapMan
                 temp = line.Split(vbTab)
                 ' Memo lines are tab separated and are written as third field, first, second, then
                 ' the fixed 1 and 5 and an empty last field. For example "10<TAB>20<TAB>shop"
-                ' becomes "shop,10,20,1,5,". A line with fewer than three fields is skipped, and a comma in the
-                ' name is written as a full-width comma, as SaveMapdata does.
+                ' becomes "shop,10,20,1,5,". A line with fewer than three fields is skipped, and a
+                ' comma in the name is written as a full-width comma, as SaveMapdata does.
                 If temp.Length >= 3 Then otext = otext + temp(2).Replace(",", "，") + "," + temp(0) + "," + temp(1) + ",1,5," + vbCrLf
             End If
         End While

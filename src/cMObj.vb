@@ -225,7 +225,8 @@ Public Class cMObj
             ' Rows whose text starts with 一時入力 stay in the table but are not written, nor is a
             ' "size" row that LoadOpt read, since the header above carries the size.
             If r(5).ToString.StartsWith("一時入力") = False And r(0).ToString <> "size" Then
-                ' A comma in the id would split it into two fields, so it is written as a full-width comma.
+                ' A comma in the id would split it into two fields, so it is written as a full-width
+                ' comma.
                 buf = r(0).ToString.Replace(",", "，") & "," &
                         r(1).ToString & "," &
                         r(2).ToString & "," &
